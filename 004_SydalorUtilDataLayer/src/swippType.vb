@@ -320,7 +320,17 @@ Public Class DeviceGrp
     Public Group_ID As Int64 = 0
     Public Shared ReadOnly Property SelStr As String
         Get
-            Return "SELECT [ID] ,[Group_ID]  FROM [dbo].[Devices]  where [Type]='MP104'"
+            Return "SELECT  ID,Group_ID FROM Devices WHERE Type='MP104' or Type='ST609'"
+        End Get
+    End Property
+    Public ReadOnly Property dev As Int64
+        Get
+            Return ID
+        End Get
+    End Property
+    Public ReadOnly Property group As Int64
+        Get
+            Return Group_ID
         End Get
     End Property
     Public Shared Function Parse(r As SqlDataReader) As DeviceGrp
@@ -761,30 +771,5 @@ Public Class Devices
 
     End Function
 #End Region
-    Public Class DeviceGrp
-        Private dev_ As Int64
-        Private group_ As Int64
-        Public ReadOnly Property dev As Int64
-            Get
-                Return dev_
-            End Get
-        End Property
-        Public ReadOnly Property group As Int64
-            Get
-                Return group_
-            End Get
-        End Property
-        Public Shared ReadOnly Property selStr As String
-            Get
-                Return "SELECT  ID,Group_ID FROM Devices WHERE Type='MP104' or Type='ST609'"
-            End Get
-        End Property
-        Public Shared Function Parse(re As SqlDataReader) As DeviceGrp
-            Dim d As New DeviceGrp
-            d.dev_ = re.GetInt64(0)
-            d.group_ = re.GetInt64(1)
-            Return d
-        End Function
-    End Class
 End Class
 #End Region

@@ -34,7 +34,7 @@ Public Class IniFile
     Private HelpString As System.Text.StringBuilder
     Private IniHash As New Hashtable
 
-    Private Crypt As New Sydalor.Util.Cryptography.StringCryption
+    Private Crypt As New Global.IniFile.Cryptography.StringCryption
     Private glbFilePath As String
     Private mCryptKey As Integer
     Private mCryptSetting As Boolean
