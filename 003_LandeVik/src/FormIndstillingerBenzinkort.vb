@@ -39,12 +39,12 @@ Public Class FormIndstillingerBenzinkort
 		OKEnabled = False
 		' Stepping through the numeric range from HydroTexaco to Q8 adds one item per value, in
 		' value order. A provider added outside that range never appears.
-		For k As DataLayer.NoneTransActionTable.KortFirma = DataLayer.NoneTransActionTable.KortFirma.HydroTexaco To DataLayer.NoneTransActionTable.KortFirma.Q8
+		For k As DataLayer.NoneTransActionTable.KortFirma = DataLayer.NoneTransActionTable.KortFirma.Hydro_Texaco To DataLayer.NoneTransActionTable.KortFirma.Q8
 			' A provider whose settings file has no entries is listed in brackets but can still be
 			' selected.
 			Item = "[" & k.ToString & "]"
 			Select Case k
-				Case DataLayer.NoneTransActionTable.KortFirma.HydroTexaco
+				Case DataLayer.NoneTransActionTable.KortFirma.Hydro_Texaco
 					If glbHydroTexacoIniFile.Count > 0 Then
 						HydroTexacoEnabled = True
 						Item = k.ToString
@@ -80,7 +80,7 @@ Public Class FormIndstillingerBenzinkort
 		' box stays hidden.
 		mKortFirma = CType(ComboBoxCardFirm.SelectedIndex, DataLayer.NoneTransActionTable.KortFirma)
 		Select Case mKortFirma
-			Case DataLayer.NoneTransActionTable.KortFirma.HydroTexaco
+			Case DataLayer.NoneTransActionTable.KortFirma.Hydro_Texaco
 				visHydroTexaco()
 			Case DataLayer.NoneTransActionTable.KortFirma.Q8
 				visQ8()

@@ -35,7 +35,7 @@ Public Class FormStatistikGrupper
                 ALSub.Add(.ID)
                 ALSub.Add(.Navn)
                 ALSub.Add(.PZone)
-                LI = New MyListView.ListViewItemStruct(ALSub, Nothing, "")
+                LI = New MyListView.ListViewItemStruct(ALSub, Color.Empty, "")
                 LI.TagObject = Gruppe
                 AL.Add(LI)
 

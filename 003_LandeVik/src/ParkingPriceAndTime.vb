@@ -1,4 +1,5 @@
 Imports Sydalor.Util.Functions
+Imports Sydalor.Util.Functions.DateFunctions
 Imports Sydalor.Util.DataLayer
 ''' <summary>
 ''' Works out price and paid time for one stay in one group. Every instance loads all price rules,

@@ -333,9 +333,9 @@ Public Module [global]
         With ySB
             ' This builds a filter such as "MB_DB_INITIALCATALOG = 'Kunde1' AND MB_Bruger_ID =
             ' 42", which limits access rows to the current customer and user.
-            .Append(BrugerMenuPunktAdgang.Variable.MB_DB_INITIALCATALOG.ToString + " = '" + CUSTOMER_INITIALCATALOG + "' ")
+            .Append(BrugerMenuPunktAdgang.Variable.INITIALCATALOG.ToString + " = '" + CUSTOMER_INITIALCATALOG + "' ")
             .Append("AND ")
-            .Append(BrugerMenuPunktAdgang.Variable.MB_Bruger_ID.ToString + " = ")
+            .Append(BrugerMenuPunktAdgang.Variable.Bruger_ID.ToString + " = ")
             .Append(glbUserLogedOn.ID)
         End With
 

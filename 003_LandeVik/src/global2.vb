@@ -21,7 +21,7 @@ Module global2
 
         ' The device list is loaded on the first call only and is kept for the rest of the
         ' session.
-        If glb_ALDevices Is Nothing Then glb_ALDevices = Devices.HentAlle(Devices.Variable.Device_Type_ID.ToString + " = 'MP104'")
+        If glb_ALDevices Is Nothing Then glb_ALDevices = Devices.HentAlle(Devices.Variable.Type.ToString + " = 'MP104'")
 
         For Each yDevice In glb_ALDevices
             If yDevice.ID = pDevice_ID Then

@@ -303,7 +303,7 @@ Public Class clsClientsCollection
 
     Public Function ContactMASTER() As Boolean Implements PacketSender.ContactMASTER
 
-        Dim pOK As Boolean = Connect(glbSBS_MASTER_IP, glbSBS_KLIENT_HASHCODE, glbSBS_PORTNR, New SetSBS_BASE_ID(Me))
+        Dim pOK As Boolean = Connect(glbSBS_MASTER_IP, glbSBS_KLIENT_HASHCODE, glbSBS_PORTNR, New SetDALTETEC_BASE_ID(Me))
 
 
         If pOK = False Then

@@ -151,7 +151,7 @@ Public Class UserControlAlarmTypeMobil
             Exit Sub
         End If
         Dim sb As New StringBuilder
-        sb.Append(AlarmMobil.Variable.ALARM_TYPE_ID.ToString & " = " & mAlarmType.ID)
+        sb.Append(AlarmMobil.Variable.AlarmType_ID.ToString & " = " & mAlarmType.ID)
         sb.Append(" AND ")
         sb.Append(AlarmMobil.Variable.BRUGER_ID.ToString & " = " & mBruger.ID)
         Dim al As ArrayList = AlarmMobil.HentAlle(sb.ToString, 0)

@@ -79,7 +79,7 @@ Public Class UserControlAnprDoor
         ' The shared connection is open only around Create; sending uses the separate gateway
         ' connection.
         cmd.Connection.Open()
-        da = ANPR_door.Create(cmd, tbTlf.Text, glbDALTETEC_KLIENT_HASHCODE, glbUserLogedOn.Brugernavn, 30)
+        da = ANPR_door.Create(cmd, tbTlf.Text, glbSBS_KLIENT_HASHCODE, glbUserLogedOn.Brugernavn, 30)
         cmd.Connection.Close()
         If da Is Nothing Then
             lblResul.Text = "Fejl i oprettelse"

@@ -71,8 +71,8 @@ Public Class UserControlBrugerrettigheder
 
         Call OpenDBLandeVik()
         ' Rows are limited to this client hash. The ORDER BY is what GetMenupunkter depends on.
-        mALVIEWBaseMenuPunktAdgang = VIEWBaseMenuPunktAdgang.HentAlle("KlientHash = '" & glbDALTETEC_KLIENT_HASHCODE & "' ORDER BY Menu_ID, MenuPunkt_ID")
-        mALMenu = BrugerMenu.HentAlleTilBase(glbDALTETEC_KLIENT_HASHCODE)
+        mALVIEWBaseMenuPunktAdgang = VIEWBaseMenuPunktAdgang.HentAlle("KlientHash = '" & glbSBS_KLIENT_HASHCODE & "' ORDER BY Menu_ID, MenuPunkt_ID")
+        mALMenu = BrugerMenu.HentAlleTilBase(glbSBS_KLIENT_HASHCODE)
         Call CloseDBLandeVik()
 
     End Sub

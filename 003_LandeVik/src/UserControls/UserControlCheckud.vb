@@ -195,7 +195,7 @@ Public Class UserControlCheckud
         Long.TryParse(TextBoxDevice_ID.Text, mDevice_ID)
 
         Dim sb As New Text.StringBuilder
-        Dim alleDevicesToSend As List(Of Sydalor.Util.DataLayer.Devices) = Sydalor.Util.DataLayer.Devices.HentAlle(Sydalor.Util.DataLayer.Devices.Variable.Device_ID.ToString & " = " & mDevice_ID)
+        Dim alleDevicesToSend As List(Of Sydalor.Util.DataLayer.Devices) = Sydalor.Util.DataLayer.Devices.HentAlle(Sydalor.Util.DataLayer.Devices.Variable.ID.ToString & " = " & mDevice_ID)
 
         ' Exactly one device must match the ID. None or several both stop here.
         If alleDevicesToSend.Count <> 1 Then
@@ -210,18 +210,18 @@ Public Class UserControlCheckud
             With sb
                 ' EB devices store check-ins under their own ID, the others under their group ID.
                 If mCheckoutData.device.EB Then
-                    .Append(Sydalor.Util.DataLayer.Incheck.Variable.Device_ID.ToString & " = " & mCheckoutData.device.ID)
+                    .Append(Sydalor.Util.DataLayer.Incheck.Variable.DeviceID.ToString & " = " & mCheckoutData.device.ID)
                 Else
-                    .Append(Sydalor.Util.DataLayer.Incheck.Variable.Device_ID.ToString & " = " & mCheckoutData.device.Group_ID)
+                    .Append(Sydalor.Util.DataLayer.Incheck.Variable.DeviceID.ToString & " = " & mCheckoutData.device.Group_ID)
                 End If
                 .Append(" AND ")
                 ' Single quotes are doubled so the ticket number stays inside the SQL string
                 ' literal.
-                .Append(Sydalor.Util.DataLayer.Incheck.Variable.ConfimNumber.ToString & " = '" & TextBoxBilletNr.Text.Replace("'", "''") & "'")
+                .Append(Sydalor.Util.DataLayer.Incheck.Variable.RunningNbr.ToString & " = '" & TextBoxBilletNr.Text.Replace("'", "''") & "'")
                 .Append(" AND ")
                 ' Only check-ins with no checkout device are still open.
-                .Append("(" & Sydalor.Util.DataLayer.Incheck.Variable.u_device_ID.ToString & " IS NULL OR " &
-                        Sydalor.Util.DataLayer.Incheck.Variable.u_device_ID.ToString & " = '0')")
+                .Append("(" & Sydalor.Util.DataLayer.Incheck.Variable.Processed.ToString & " IS NULL OR " &
+                        Sydalor.Util.DataLayer.Incheck.Variable.Processed.ToString & " = '0')")
                 ' Newest first, so the most recent open check-in for the ticket is picked below.
                 .Append(" ORDER BY CAST(TransactionTimeStamp AS datetime) DESC")
             End With

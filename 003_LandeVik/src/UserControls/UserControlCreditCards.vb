@@ -95,7 +95,7 @@ Public Class UserControlCreditCards
             ' list keeps every item's index equal to its enum value.
             Dim mEnumStr As String = "[" & e.ToString & "]"
             Select Case e
-                Case NoneTransActionTable.KortFirma.HydroTexaco
+                Case NoneTransActionTable.KortFirma.Hydro_Texaco
                     ' A company counts as set up when its settings file has any entries at all.
                     If glbHydroTexacoIniFile.Count > 0 Then
                         HydroTexacoEnabled = True
@@ -180,7 +180,7 @@ Public Class UserControlCreditCards
             ' disabled ones.
             mKortFirma = ComboBoxCardFirm.SelectedIndex
             Select Case mKortFirma
-                Case NoneTransActionTable.KortFirma.HydroTexaco
+                Case NoneTransActionTable.KortFirma.Hydro_Texaco
                     If HydroTexacoEnabled Then
                         mALNoneTransAction = NoneTransActionTableDeCrypt.HentByKortFirmaDeCrypt(mKortFirma, mFraDato, mTilDato)
                         Call HydroTexaco()
@@ -680,7 +680,7 @@ Public Class UserControlCreditCards
         ' afterwards.
         mKortFirma = ComboBoxCardFirm.SelectedIndex
         Select Case mKortFirma
-            Case NoneTransActionTable.KortFirma.HydroTexaco
+            Case NoneTransActionTable.KortFirma.Hydro_Texaco
                 If HydroTexacoEnabled Then
                     ' This reads FileNumber as currently stored. After an update with data, that
                     ' is the bumped number; after Fortryd, it is the decremented one.

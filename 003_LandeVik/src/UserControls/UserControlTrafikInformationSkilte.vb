@@ -168,7 +168,7 @@ Public Class UserControlTrafikInformationSkilte
 
     Private Sub MenuItemOpdater_Click(sender As Object, e As EventArgs)
         Dim signBoxList As List(Of Long)
-        signBoxList = DataLayer.Devices_Skilte.GetUniqueValues(DataLayer.Devices_Skilte.Variable.MASTERID, "1 = 1")
+        signBoxList = DataLayer.Devices_Skilte.GetUniqueValues(DataLayer.Devices_Skilte.Variable.Device_ID_Owner, "1 = 1")
         UserControlCheckedListBoxAutomater_1.FillCheckedListBoxAutomater(True, signBoxList)
     End Sub
 

@@ -49,7 +49,7 @@ Public Class UserControlTrafikInformationStatistik
 	End Sub
 
 	Private Sub Init()
-		Dim deviceIDs As List(Of Long) = Sydalor.Util.DataLayer.Devices_Skilte.GetUniqueValues(Sydalor.Util.DataLayer.Devices_Skilte.Variable.APID, "1 = 1")
+		Dim deviceIDs As List(Of Long) = Sydalor.Util.DataLayer.Devices_Skilte.GetUniqueValues(Sydalor.Util.DataLayer.Devices_Skilte.Variable.Device_ID, "1 = 1")
 		UserControlCheckedListBoxAutomater1.FillCheckedListBoxAutomater(True, deviceIDs)
 		LabelAutomater.Text = LabelAutomater.Tag & " " & UserControlCheckedListBoxAutomater1.CheckedListBoxAutomater.Items.Count
 	End Sub

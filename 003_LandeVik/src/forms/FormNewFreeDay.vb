@@ -58,7 +58,7 @@ Public Class FormNewFreeDay
 				Do While FromDate <= ToDate
 					' Style 105 reads dd-mm-yyyy, so this format must stay dd-MM-yyyy or the wrong
 					' day matches.
-					Dim ALExisting As List(Of DataLayer.FreeDays) = DataLayer.FreeDays.HentAlle(DataLayer.FreeDays.Variable.Date.ToString & " =CONVERT(datetime, '" & FromDate.ToString("dd-MM-yyyy") & "',105)")
+					Dim ALExisting As List(Of DataLayer.FreeDays) = DataLayer.FreeDays.HentAlle(DataLayer.FreeDays.Variable.DateOfFreeDay.ToString & " =CONVERT(datetime, '" & FromDate.ToString("dd-MM-yyyy") & "',105)")
 
 					For Each NewID As Long In ALGroups
 						' An existing entry for this group and day is renamed, not duplicated.

@@ -26,6 +26,11 @@ Public Class DateFunctions
         UnderScore
         Bindestreg
         Punkt
+        Slash
+        Dash = Bindestreg
+        Minus = Bindestreg
+        Dot = Punkt
+        Colon = Semikolon
     End Enum
 
     ''' <summary>
@@ -79,6 +84,8 @@ Public Class DateFunctions
                 sl = " "
             Case Functions.DateFunctions.Delimiter.Punkt
                 sl = "."
+            Case Functions.DateFunctions.Delimiter.Slash
+                sl = "/"
             Case Functions.DateFunctions.Delimiter.UnderScore
                 sl = "_"
             Case Else
