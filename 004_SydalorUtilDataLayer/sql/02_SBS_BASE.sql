@@ -70,3 +70,68 @@ INSERT INTO CardFirm (CardFirmNo, Name, Type, sort, Tekst) VALUES
  (4, N'VISA', N'kredit', 1, N'Visa'), (5, N'MASTERCARD', N'kredit', 2, N'MasterCard'), (4571, N'DANKORT', N'kredit', 3, N'Visa/Dankort'),
  (707126, N'OK', N'benzin', 4, N'OK'), (740580, N'Q8', N'benzin', 5, N'Q8'), (704102, N'Hydro_Texaco', N'benzin', 6, N'Hydro/Texaco'), (600417, N'METAX', N'benzin', 7, N'Metax')
 GO
+-- The menus of the main window: one Menu per header, one MenuPunkt per item; the installation has them all
+-- and the seeded user has the right to them all.
+INSERT INTO Menu (Menu) VALUES (N'Statistik'), (N'Kommando'), (N'KreditKort'), (N'Administration'), (N'Dokumentation'), (N'Udcheckning')
+GO
+INSERT INTO MenuPunkt (MenuID, MenuTekst, HlpTekst) VALUES
+ (1, N'Kreditkort transaktioner', N'Omsætning pr. automat for kreditkort i en periode.'),
+ (1, N'Debitkort transaktioner', N'Omsætning pr. automat for debitkort.'),
+ (1, N'Mønt transaktioner', N'Omsætning pr. automat i mønt.'),
+ (1, N'Gebyr transaktioner', N'Gebyrer pr. automat.'),
+ (1, N'MobilePay transaktioner', N'Omsætning med MobilePay.'),
+ (1, N'Swipp transaktioner', N'Omsætning med Swipp.'),
+ (1, N'Alle transaktioner', N'Alle transaktioner med parkeringstid.'),
+ (1, N'Gebyr detaljer', N'Transaktioner med gebyr.'),
+ (1, N'Dagsomsætning', N'Omsætningen dag for dag.'),
+ (1, N'Korttyper', N'Statistik pr. korttype.'),
+ (1, N'Tidsinterval', N'Statistik pr. tidsinterval.'),
+ (1, N'Tidsinterval antal', N'Antal betalinger pr. tidsinterval.'),
+ (1, N'Licensparkering', N'Statistik for licensparkering.'),
+ (1, N'Aktiveringsstatistik', N'Indcheckninger mod betalt maks. tid.'),
+ (1, N'VareStatistik', N'Statistik pr. vare.'),
+ (1, N'Periodestatistik', N'Statistik pr. statistikgruppe og uge.'),
+ (1, N'Belægning', N'Antal parkerede biler pr. interval.'),
+ (1, N'Tømmestatistik', N'Tømninger af møntboksen.'),
+ (1, N'Parkeringstid mønt', N'Parkeringstid købt med mønt.'),
+ (1, N'Trafikinformation statistik', N'Tællinger fra P-skiltene.'),
+ (1, N'Alarmstatistik', N'Alarmer i en periode.'),
+ (2, N'Status automater', N'Hardwarestatus for de valgte automater.'),
+ (2, N'Møntstatus', N'Indholdet af møntboksen.'),
+ (2, N'Diskstatus', N'Diskplads på automaterne.'),
+ (2, N'Genstart automat', N'Genstart programmet eller automaten.'),
+ (2, N'Trafikinformation skilte', N'P-skiltenes tal og tilstand.'),
+ (2, N'Kommunikation', N'Pakker til og fra SBS DataKomm.'),
+ (2, N'Historik', N'Kommandoer modtaget af masteren.'),
+ (3, N'Afregning benzinkort', N'Afregningsfiler og fakturaer til benzinselskaberne.'),
+ (3, N'Spærreliste', N'Spærrede benzinkort.'),
+ (3, N'Forudbetalte kort', N'Forudbetalte kort.'),
+ (3, N'MobilePay', N'MobilePay betalinger.'),
+ (3, N'Indstillinger benzinkort', N'Filindstillinger pr. benzinselskab.'),
+ (3, N'Indstillinger faktura', N'Fakturaadresser, moms og gebyr.'),
+ (3, N'Fakturanummer', N'Næste fakturanummer.'),
+ (4, N'Brugere', N'Opret, ret og slet brugere.'),
+ (4, N'Brugerrettigheder', N'Brugernes adgang til menupunkterne.'),
+ (4, N'SMS alarmer', N'Alarmer der sendes som SMS.'),
+ (4, N'SMS tekster', N'Tekster til SMS alarmer.'),
+ (4, N'SMS døråben', N'Send en dørkode som SMS.'),
+ (4, N'Kvittering', N'Kvitteringens udseende.'),
+ (4, N'Gratis dage', N'Dage uden betaling.'),
+ (4, N'Fast automatisk udcheckning', N'Faste tider for automatisk udcheckning.'),
+ (4, N'Stop automatisk udcheckning', N'Dage og tider uden automatisk udcheckning.'),
+ (4, N'Indstillinger', N'Programmets indstillinger.'),
+ (4, N'Ini indstillinger', N'Indstillinger i inifile.ini.'),
+ (5, N'Hændelseslog', N'Alle hændelser på automaterne.'),
+ (5, N'Alarmer', N'Aktuelle alarmer.'),
+ (5, N'Sydalor hændelser', N'Alarmhændelser i en periode.'),
+ (5, N'Om', N'Version og ændringer.'),
+ (6, N'Indcheckede', N'Indcheckede biler.'),
+ (6, N'Dobbelt indcheck', N'Biler indchecket to gange.'),
+ (6, N'Søg indcheck', N'Søg en indcheckning.'),
+ (6, N'Udcheckning', N'Udcheck en bil manuelt.'),
+ (6, N'Bagudbetaling', N'Indcheckninger og deres betaling.')
+GO
+INSERT INTO BaseMenuPunktAdgang (Base_KlientHash, MenuPunkt_ID) SELECT N'LANDEVIK-DEMO', ID FROM MenuPunkt
+GO
+INSERT INTO BrugerMenuPunktAdgang (INITIALCATALOG, Bruger_ID, MenuPunkt_ID) SELECT N'LANDEVIK_KUNDE', 1, ID FROM MenuPunkt
+GO

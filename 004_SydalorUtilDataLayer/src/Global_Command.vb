@@ -92,6 +92,7 @@ Public Class Global_Command
         While lDR.Read
             lClassList.Add(GetByDr(lDR))
         End While
+        lDR.Close()
 
         Return lClassList
 

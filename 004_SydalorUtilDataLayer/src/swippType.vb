@@ -291,6 +291,7 @@ Public Class TakstTyper
 
             End If
         End While
+        dr.Close()
         Return typer
 
 
