@@ -123,6 +123,10 @@ Public Class ClientPacket
 
     End Sub
 
+    Private Sub Timer_TimerEvent(ByVal Handle As TimeoutTimer.Timer_Events) Handles Timer.TimerEvent
+        RaiseEvent PacketEvent(enuEvents.TIMEOUT, proccessID)
+    End Sub
+
     Public Sub StopTimer()
 
         Timer.StopTimer()
