@@ -14,4 +14,55 @@ Module Program
         Assert.True(OpenDBCustomer())
         glbUserLogedOn = Sydalor.Util.DataLayer.Bruger.HentFraBrugerNavnAdgangskode("admin", "admin")
     End Sub
+
+    ''' <summary>Logs in through FormLogin with the installation's keys, as the start does; message boxes are answered.</summary>
+    Public Function FormLoginResult(ByVal pBruger As String, ByVal pAdgangskode As String) As DialogResult
+        LANDEVIK_DATASOURCE = "127.0.0.1"
+        Application.UserAppDataRegistry.SetValue("INIKEY", "1234")
+        glbSBS_KLIENT_HASHCODE = "LANDEVIK-DEMO"
+        Using login As New FormLogin
+            login.Show()
+            login.TextBoxBrugernavn.Text = pBruger
+            login.TextBoxAdgangskode.Text = pAdgangskode
+            Using svar As New Timer With {.Interval = 200}
+                AddHandler svar.Tick, Sub() LukBeskeder()
+                svar.Start()
+                login.ButtonOK.PerformClick()
+            End Using
+            Return login.DialogResult
+        End Using
+    End Function
+
+    Private Sub LukBeskeder()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name.Contains("MessageBox") Then f.Close()
+        Next
+    End Sub
+
+    Private mMain As frmMain
+
+    ''' <summary>The main window of the seeded user, shown.</summary>
+    Public Function Hovedvindue() As frmMain
+        If mMain Is Nothing Then
+            Assert.Equal(DialogResult.OK, FormLoginResult("admin", "admin"))
+            mMain = New frmMain
+            mMain.Show()
+            Vent(Function() False, 1000)
+        End If
+        Return mMain
+    End Function
+
+    ''' <summary>Lets the window work until the condition holds or the time is up.</summary>
+    Public Function Vent(ByVal pBetingelse As Func(Of Boolean), Optional ByVal pMs As Integer = 10000) As Boolean
+        Dim slut As Date = Now.AddMilliseconds(pMs)
+        Do Until pBetingelse() OrElse Now > slut
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return pBetingelse()
+    End Function
+
+    Public Function HoejrePanel(ByVal pMain As frmMain) As Control
+        Return pMain.Controls.OfType(Of Panel).First(Function(p) p.Dock = DockStyle.Fill).Controls(0)
+    End Function
 End Module
