@@ -62,6 +62,36 @@ Module Program
         Return pBetingelse()
     End Function
 
+    Private mUi As Control
+
+    ''' <summary>
+    ''' Runs a test's work on the one thread that owns the program's windows, as the program has one
+    ''' UI thread; answers from the SBS master are handed to it.
+    ''' </summary>
+    Public Sub OnUi(ByVal pArbejde As Action)
+        If mUi Is Nothing Then
+            Dim klar As New Threading.ManualResetEvent(False)
+            Dim ui As New Threading.Thread(Sub()
+                                               mUi = New Control
+                                               mUi.CreateControl()
+                                               klar.Set()
+                                               Application.Run()
+                                           End Sub) With {.IsBackground = True}
+            ui.SetApartmentState(Threading.ApartmentState.STA)
+            ui.Start()
+            klar.WaitOne()
+        End If
+        Dim fejl As Exception = Nothing
+        mUi.Invoke(Sub()
+                       Try
+                           pArbejde()
+                       Catch ex As Exception
+                           fejl = ex
+                       End Try
+                   End Sub)
+        If fejl IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(fejl).Throw()
+    End Sub
+
     Public Function HoejrePanel(ByVal pMain As frmMain) As Control
         Return pMain.Controls.OfType(Of Panel).First(Function(p) p.Dock = DockStyle.Fill).Controls(0)
     End Function

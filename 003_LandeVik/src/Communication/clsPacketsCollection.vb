@@ -206,7 +206,7 @@ Namespace Communication
 						Me.comStatusInt.AddToStatus("Kommando sendt til " & name)
 					Case Commands.DISK_STATUS
 						System.Console.WriteLine(Commands.DISK_STATUS.ToString)
-					Case Commands.STATUS_HARDWARE_IO
+					Case Commands.STATUS_HARDWARE_IO, Commands.MP104_GET_FILE
 					Case Else
 						MsgBox("Recieved an unhandled command : " & p.command.ToString)
 				End Select
