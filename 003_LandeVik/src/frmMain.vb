@@ -18,6 +18,7 @@ Public Class frmMain
     Private mPanelHoejre As New Panel With {.Dock = DockStyle.Fill}
     Private mStatus As New ListBox With {.Dock = DockStyle.Bottom, .Height = 64}
     Private mTreeView As usrTreeView
+    Private WithEvents mOutlook As Outlook(Of VIEWDataBaseAdgangNy)
     Private mNavigation As New UserControlNavigation
     Private mPropertyPage As UserControlPropertyPage
     Private mCheckud As UserControlCheckud
@@ -68,8 +69,11 @@ Public Class frmMain
         mClients = New clsClientsCollection(mKommunication, Me)
         mCheckud = New UserControlCheckud(Me)
         mPropertyPage = New UserControlPropertyPage(Me)
-        mTreeView = New usrTreeView(Me) With {.Dock = DockStyle.Fill}
-        mPanelVenstre.Controls.Add(mTreeView)
+        ' The site tree stands under the button of the installation's database.
+        mTreeView = New usrTreeView(Me)
+        mOutlook = New Outlook(Of VIEWDataBaseAdgangNy)(mPanelVenstre, mTreeView)
+        mOutlook.addButton(mAdgang.DatabaseNavn, mAdgang)
+        mOutlook.ShowButtons()
 
         mTray = New TrayIconClass({New MenuItem("Vis", Sub() Activate()), New MenuItem("Afslut", Sub() Close())}, Icon, "DALTETEC BASE")
         mTray.Show()
@@ -77,8 +81,19 @@ Public Class frmMain
 
     ''' <summary>The site tree can load once it is shown; then the link to the SBS master is opened.</summary>
     Private Sub frmMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        mOutlook.ShowTreeView(0, True)
         mTreeView.LoadTreeView(mNavigation, mPropertyPage)
+        ' The map starts at the top of the site.
+        If mTreeView.oTv.Nodes.Count > 0 Then
+            mTreeView.oTv.SelectedNode = Nothing
+            mTreeView.oTv.SelectedNode = mTreeView.oTv.Nodes(0)
+        End If
         mClients.ContactMASTER()
+    End Sub
+
+    Private Sub mOutlook_Button_Clicked(ButtonName As String, ButtonTag As VIEWDataBaseAdgangNy) Handles mOutlook.Button_Clicked
+        mOutlook.ShowTreeView(0, True)
+        mPanelVenstre.Enabled = True
     End Sub
 
     Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
