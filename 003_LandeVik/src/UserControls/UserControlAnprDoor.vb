@@ -76,11 +76,12 @@ Public Class UserControlAnprDoor
 
         cn = SolBase.GetInstance().DBConnection
         cmd = New SqlCommand With {.Connection = cn}
-        ' The shared connection is open only around Create; sending uses the separate gateway
-        ' connection.
-        cmd.Connection.Open()
+        ' The connection is shared, so it is opened and closed around Create only if it was closed;
+        ' sending uses the separate gateway connection.
+        Dim openAlready As ConnectionState = cn.State
+        If openAlready <> ConnectionState.Open Then cmd.Connection.Open()
         da = ANPR_door.Create(cmd, tbTlf.Text, glbSBS_KLIENT_HASHCODE, glbUserLogedOn.Brugernavn, 30)
-        cmd.Connection.Close()
+        If openAlready <> ConnectionState.Open Then cmd.Connection.Close()
         If da Is Nothing Then
             lblResul.Text = "Fejl i oprettelse"
         Else
