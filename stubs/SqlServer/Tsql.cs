@@ -109,6 +109,8 @@ static class Tsql
             if (t.Is("BEGIN")) begins++;
             if (t.Is("END") && begins > 0) begins--;
             if (depth == 0 && begins == 0 && (t.Text == ";" || t.Is("GO"))) { yield return cur; cur = new List<Tok>(); continue; }
+            // T-SQL needs no ';' between statements: a SET outside an UPDATE starts a new one.
+            if (depth == 0 && t.Is("SET") && cur.Any(x => x.Kind != K.Space) && !cur.First(x => x.Kind != K.Space).Is("UPDATE")) { yield return cur; cur = new List<Tok>(); }
             cur.Add(t);
         }
         yield return cur;

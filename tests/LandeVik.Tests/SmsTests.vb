@@ -18,9 +18,10 @@ Public Class SmsTests
                  Assert.EndsWith(" sendt til 12345678", skaerm.lblResul.Text)
                  Dim kode As String = skaerm.lblResul.Text.Split(" "c)(1)
                  Using cn As New SqlClient.SqlConnection("data source=127.0.0.1;initial catalog=SMS_GateWay;user id=YOUR_USER_ID;password=YOUR_PASSWORD"),
-                       cmd As New SqlClient.SqlCommand("SELECT Message FROM Messages WHERE SentTo = '12345678' AND Acount_ID = 1", cn)
+                       cmd As New SqlClient.SqlCommand("SELECT COUNT(*) FROM Messages WHERE SentTo = '12345678' AND Acount_ID = 1 AND Message = @m", cn)
+                     cmd.Parameters.AddWithValue("@m", "LANDEVIK DEMO port kode: " & kode)
                      cn.Open()
-                     Assert.Equal("LANDEVIK DEMO port kode: " & kode, cmd.ExecuteScalar())
+                     Assert.Equal(1, cmd.ExecuteScalar())
                  End Using
              End Sub)
     End Sub

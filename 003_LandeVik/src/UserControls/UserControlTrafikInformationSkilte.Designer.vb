@@ -128,7 +128,11 @@ Partial Class UserControlTrafikInformationSkilte
         Me.dgvSkilte.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dgvSkilte.BackgroundColor = System.Drawing.Color.FromArgb(242, 243, 245)
         Me.dgvSkilte.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        ' Mono's DataGridView fails to size the columns when they are added after its new row;
+        ' the new row is allowed again once the columns are there.
+        Me.dgvSkilte.AllowUserToAddRows = False
         Me.dgvSkilte.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DagDataColumn, Me.StartDataColumn, Me.SlutDataColumn, Me.ValDataColumn})
+        Me.dgvSkilte.AllowUserToAddRows = True
         Me.dgvSkilte.DataSource = Me.DagTidBindingSource
         Me.dgvSkilte.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgvSkilte.Location = New System.Drawing.Point(3, 45)
