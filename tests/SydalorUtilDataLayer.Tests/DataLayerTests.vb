@@ -111,4 +111,46 @@ Public Class DataLayerTests
         Assert.Equal(6, Sydalor.Util.DataLayer.BrugerGruppe.HentAlle().Count)
     End Sub
 
+    <Fact>
+    Public Sub EnManuelUdcheckningLukkerIndcheckningenOgLogger()
+        OpenKunde()
+        Execute("INSERT INTO Devices (Group_ID, Type, Name, EB) VALUES (77, N'MP104', N'Udkoersel A', 0), (77, N'MP104', N'Udkoersel B', 0)")
+        Execute("INSERT INTO Incheck (DeviceID, CardNbr, TransactionTimeStampDT, TransactionTimeStamp, RunningNbr) " &
+                "VALUES (77, N'4571000000009999', CONVERT(DATETIME, '04-01-2020 09:00:00', 105), N'04-01-2020 09:00:00', N'5150')")
+        Execute("INSERT INTO InCheckData (GroupID, cardNr, runningNbr, InCheckTime) VALUES (77, N'4571000000009999', 5150, CONVERT(DATETIME, '04-01-2020 09:00:00', 105))")
+        Try
+            Dim inchk As Sydalor.Util.DataLayer.Incheck = Sydalor.Util.DataLayer.Incheck.HentAlle("DeviceID = 77")(0)
+            inchk.CheckOut(77, #1/4/2020 11:30:00 AM#, 2000, "admin", "LANDEVIK-DEMO")
+
+            Dim lukket As Sydalor.Util.DataLayer.Incheck = Sydalor.Util.DataLayer.Incheck.HentFraId(inchk.ID)
+            Assert.True(lukket.Processed)
+            Assert.Equal("BASE", lukket.TransactionID)
+            Assert.Equal(2000L, SolBase.GetInstance.ExecuteScalar("SELECT Amount100 FROM InCheckData WHERE GroupID = 77 AND OutTime = CONVERT(DATETIME, '04-01-2020 11:30:00', 105)", Nothing))
+            Assert.Equal(2, SolBase.GetInstance.ExecuteScalar("SELECT COUNT(*) FROM EBOUT WHERE RunningNbr = '5150'", Nothing))
+            Assert.Equal(True, SolBase.GetInstance.ExecuteScalar("SELECT TOP 1 updatedOk FROM base_udtjeklog WHERE incheckId = " & inchk.ID & " ORDER BY id DESC", Nothing))
+        Finally
+            Execute("DELETE FROM EBOUT WHERE RunningNbr = '5150'")
+            Execute("DELETE FROM InCheckData WHERE GroupID = 77")
+            Execute("DELETE FROM Incheck WHERE DeviceID = 77")
+            Execute("DELETE FROM Devices WHERE Group_ID = 77")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EnBrugerFaarEnAlarmtypeSomSms()
+        OpenKunde()
+        Dim type As New Sydalor.Util.DataLayer.AlarmType("Døren står åben", "Test", Now, Now)
+        Assert.True(type.Gem())
+        Dim mobil As New Sydalor.Util.DataLayer.AlarmMobil(type.ID, 1, Now, Now)
+        Try
+            Assert.True(mobil.Gem())
+            Dim alarmer As ArrayList = Sydalor.Util.DataLayer.VIEWAlarmTypeMobil.HentAlle("AlarmType_ID = " & type.ID, 1)
+            Assert.Single(alarmer)
+            Assert.Equal("Døren står åben", DirectCast(alarmer(0), Sydalor.Util.DataLayer.VIEWAlarmTypeMobil).Alarm)
+        Finally
+            mobil.Slet()
+            type.Slet()
+        End Try
+    End Sub
+
 End Class
