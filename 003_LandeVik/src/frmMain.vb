@@ -37,7 +37,7 @@ Public Class frmMain
     Public ReadOnly VareStatistik As New DynamicMenu
 
     Public Sub New()
-        Text = "DALTETEC BASE - " & glbUserLogedOn.Navn
+        Text = g_myAppConsts.AppName & " - " & glbUserLogedOn.Navn
         FormBorderStyle = FormBorderStyle.None
         Size = New Size(1280, 860)
         StartPosition = FormStartPosition.CenterScreen
@@ -75,7 +75,7 @@ Public Class frmMain
         mOutlook.addButton(mAdgang.DatabaseNavn, mAdgang)
         mOutlook.ShowButtons()
 
-        mTray = New TrayIconClass({New MenuItem("Vis", Sub() Activate()), New MenuItem("Afslut", Sub() Close())}, Icon, "DALTETEC BASE")
+        mTray = New TrayIconClass({New MenuItem("Vis", Sub() Activate()), New MenuItem("Afslut", Sub() Close())}, Icon, g_myAppConsts.AppName)
         mTray.Show()
     End Sub
 
@@ -332,9 +332,10 @@ Public Class frmMain
     End Function
 
     Public Sub ShowCheckOut(ByVal pDevice_ID As Long, ByVal pRunning As String, ByVal pRegNr As String, takstType As String, pIncheckTid As String, ByVal returnControl As MainUserinterface) Implements MainFormInterface.ShowCheckOut
+        ' Shown first: the first showing clears the screen, then the check-in is filled in.
+        ShowInRightPanel(mCheckud)
         mCheckud.returnControl = returnControl
         mCheckud.SetIndCheck(pDevice_ID, pRunning, pRegNr, takstType, pIncheckTid)
-        ShowInRightPanel(mCheckud)
     End Sub
 
     Public Sub ResetStatus() Implements MainFormInterface.ResetStatus
