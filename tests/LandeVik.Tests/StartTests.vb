@@ -67,4 +67,17 @@ Public Class StartTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub EnIndcheckningVisesIUdcheckningen()
+        OnUi(Sub()
+                 Dim main As frmMain = Hovedvindue()
+                 main.ShowCheckOut(2, "5150", "AB12345", "1", "04-01-2020 09:00:00", Nothing)
+
+                 Dim udcheck As UserControlCheckud = DirectCast(HoejrePanel(main), UserControlCheckud)
+                 Assert.Equal("2", udcheck.TextBoxDevice_ID.Text)
+                 Assert.Equal("5150", udcheck.TextBoxBilletNr.Text)
+                 Assert.Equal("AB12345", udcheck.TextBoxRegnr.Text)
+             End Sub)
+    End Sub
+
 End Class
