@@ -61,6 +61,7 @@ Public Class StartTests
             Dim main As frmMain = Hovedvindue()
             Dim tree As usrTreeView = main.Controls.OfType(Of Panel).First(Function(p) p.Dock = DockStyle.Left).Controls.OfType(Of usrTreeView).First()
             tree.setSelectedNode(1)
+            main.ShowNavigationInRightPanel()
             Vent(Function() False, 500)
             Dim kort As UserControlNavigation = DirectCast(HoejrePanel(main), UserControlNavigation)
             Assert.Equal(3, kort.PanelNavigation.Controls.OfType(Of NiveauImage).Count())
