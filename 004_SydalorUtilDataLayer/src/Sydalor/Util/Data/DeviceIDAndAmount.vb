@@ -1,24 +1,33 @@
 Imports System.Data.SqlClient
 
 Namespace Global.Sydalor.Util.Data
+''' <summary>Sum, count and fee of payments: columns 1 to 3 of the Select... texts below.</summary>
+Public MustInherit Class AmountAndCount
+    Public Amount As Long
+    Public Count As Long
+    Public gebyr As Long
+    Public withPart As Boolean
+
+    Protected Sub ReadSums(ByVal re As SqlDataReader)
+        If Not re.IsDBNull(1) Then Amount = CLng(re.GetValue(1))
+        Count = CLng(re.GetValue(2))
+        If Not re.IsDBNull(3) Then gebyr = CLng(re.GetValue(3))
+    End Sub
+End Class
+
 ''' <summary>
 ''' Sum, count and fee of the payments of one machine in a period. The Select... texts are the
 ''' SELECT part; the callers add WHERE and GROUP BY the machine. Amount is in hundredths when
 ''' withPart is set, else in whole kroner.
 ''' </summary>
 Public Class DeviceIDAndAmount
+    Inherits AmountAndCount
     Public DeviceID As Long
-    Public Amount As Long
-    Public Count As Long
-    Public gebyr As Long
-    Public withPart As Boolean
 
     Public Shared Function Parse(ByVal re As SqlDataReader) As DeviceIDAndAmount
         Dim rv As New DeviceIDAndAmount
         rv.DeviceID = CLng(re.GetValue(0))
-        If Not re.IsDBNull(1) Then rv.Amount = CLng(re.GetValue(1))
-        rv.Count = CLng(re.GetValue(2))
-        If Not re.IsDBNull(3) Then rv.gebyr = CLng(re.GetValue(3))
+        rv.ReadSums(re)
         Return rv
     End Function
 
@@ -63,18 +72,13 @@ End Class
 
 ''' <summary>Sum, count and fee of the card payments of one card company in a period.</summary>
 Public Class CardFirmAndAmount
+    Inherits AmountAndCount
     Public CardFirm As String = ""
-    Public Amount As Long
-    Public Count As Long
-    Public gebyr As Long
-    Public withPart As Boolean
 
     Public Shared Function Parse(ByVal re As SqlDataReader) As CardFirmAndAmount
         Dim rv As New CardFirmAndAmount
         If Not re.IsDBNull(0) Then rv.CardFirm = re.GetString(0)
-        If Not re.IsDBNull(1) Then rv.Amount = CLng(re.GetValue(1))
-        rv.Count = CLng(re.GetValue(2))
-        If Not re.IsDBNull(3) Then rv.gebyr = CLng(re.GetValue(3))
+        rv.ReadSums(re)
         Return rv
     End Function
 
