@@ -451,11 +451,7 @@ Public Class ListViewContextMenu
                 mySave.SaveCSV(dia.FileName, myLV.ListView, onlySelected)
                 Dim p As New ProcessStartInfo
 
-                Dim appName As String = Application.ExecutablePath
-                Dim i As Integer = appName.LastIndexOf("\")
-                ' Keeps the folder including the trailing backslash. For example, "C:\Prog\X.exe"
-                ' becomes "C:\Prog\".
-                appName = appName.Substring(0, i + 1)
+                Dim appName As String = AppDomain.CurrentDomain.BaseDirectory
 
                 ' Start it
                 Try
@@ -466,7 +462,7 @@ Public Class ListViewContextMenu
                     ' hidden with the same quoted file. If that also fails, its error is shown.
                     Try
                         p.Arguments = """" & dia.FileName & """"
-                        p.FileName = """" + appName & "Appstart.exe"""
+                        p.FileName = IO.Path.Combine(appName, "Appstart.exe")
                         p.CreateNoWindow = True
                         p.WindowStyle = ProcessWindowStyle.Hidden
                         p.UseShellExecute = False

@@ -64,13 +64,9 @@ Public Class SaveListViewToFile
 
 	Private Sub SaveDataToFile(onlySelected As Boolean, withHeader As Boolean)
 
-		Dim lPos As Integer
-		' The folder is the part before the last backslash. A path without one makes Substring
-		' throw.
-		lPos = mFullPathToFile.LastIndexOf("\")
 		Dim lMappe As String
 
-		lMappe = mFullPathToFile.Substring(0, lPos)
+		lMappe = Path.GetDirectoryName(mFullPathToFile)
 
 		If Directory.Exists(lMappe) = False Then
 			Directory.CreateDirectory(lMappe)

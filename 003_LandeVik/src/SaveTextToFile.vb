@@ -23,13 +23,9 @@ Public Class SaveTextToFile
     End Sub
 
     Private Sub SaveDataToFile()
-        Dim lPos As Integer
-        ' The folder is everything before the last backslash, so C:\data\out.txt gives C:\data. A
-        ' path with no backslash makes Substring throw.
-        lPos = mFullPathToFile.LastIndexOf("\")
         Dim lMappe As String
 
-        lMappe = mFullPathToFile.Substring(0, lPos)
+        lMappe = Path.GetDirectoryName(mFullPathToFile)
 
         If Directory.Exists(lMappe) = False Then
             Directory.CreateDirectory(lMappe)

@@ -477,10 +477,10 @@ Public Module [global]
     Public glbQ8IniFile As Sydalor.Util.IO.IniFile
 
     ''' <summary>
-    ''' The trailing backslash lets a file name be appended directly to these paths.
+    ''' The trailing separator lets a file name be appended directly to these paths.
     ''' </summary>
-    Public glbPathToBgImage As String = Application.StartupPath + "\bgImages\"
-    Public glbPathToIcons As String = Application.StartupPath + "\iconImages\"
+    Public glbPathToBgImage As String = System.IO.Path.Combine(Application.StartupPath, "bgImages") + System.IO.Path.DirectorySeparatorChar
+    Public glbPathToIcons As String = System.IO.Path.Combine(Application.StartupPath, "iconImages") + System.IO.Path.DirectorySeparatorChar
 
 #Region "Put Incomming Result Into This UserControl"
     Public glbPutIncomminResultIntoThisUserControl As String

@@ -8,7 +8,7 @@ Public Class MasterTests
     Private Shared mLink As clsClientsCollection
 
     ''' <summary>The link as the main window opens it: CONNECT, ACK, then REQUEST_PING makes it connected.</summary>
-    Private Shared Function Link(ByVal pMain As frmMain) As clsClientsCollection
+    Friend Shared Function Link(ByVal pMain As frmMain) As clsClientsCollection
         If mLink Is Nothing Then
             mLink = New clsClientsCollection(New UserControlKommunication(pMain), pMain)
             Assert.True(mLink.ContactMASTER())

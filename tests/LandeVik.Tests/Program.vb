@@ -33,6 +33,38 @@ Module Program
         End Using
     End Function
 
+    ''' <summary>Answers the next file dialog with a path, as a user types it and presses Open or Save.</summary>
+    Public Sub SvarFilDialog(ByVal pSti As String)
+        Dim svar As New Timer With {.Interval = 200}
+        AddHandler svar.Tick, Sub()
+                                  For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                      Dim navn = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                      Dim knap = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "Open" OrElse b.Text = "Save")
+                                      If navn Is Nothing OrElse knap Is Nothing Then Continue For
+                                      svar.Dispose()
+                                      navn.Text = pSti
+                                      knap.PerformClick()
+                                  Next
+                              End Sub
+        svar.Start()
+    End Sub
+
+    ''' <summary>Runs a statement on the customer catalog, as the machines' own rows get there.</summary>
+    Public Function Koer(ByVal pSql As String) As Object
+        Using cn As New SqlClient.SqlConnection("data source=127.0.0.1;initial catalog=LANDEVIK_KUNDE;user id=landevik;password=landevik"),
+              cmd As New SqlClient.SqlCommand(pSql, cn)
+            cn.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>A new folder under the temporary folder.</summary>
+    Public Function NyMappe() As String
+        Dim lMappe As String = IO.Path.Combine(IO.Path.GetTempPath(), "lv" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(lMappe)
+        Return lMappe
+    End Function
+
     Private Sub LukBeskeder()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType().Name.Contains("MessageBox") Then f.Close()

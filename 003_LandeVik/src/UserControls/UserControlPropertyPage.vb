@@ -210,11 +210,8 @@ Public Class UserControlPropertyPage
 
         Dim toImageRef As String = glbPathToIcons
         If Not Directory.Exists(toImageRef) Then Directory.CreateDirectory(toImageRef)  ''Create FOLDER IF Not EXIST
-        ' With no "\" in the path, LastIndexOf returns -1 and +1 gives 0, so the whole string is
-        ' the name. For "C:\pics\logo.jpg", 7 + 1 = 8 gives "logo.jpg".
-        Dim byteCopy As Integer = pFilePath.LastIndexOf("\") + 1 'Returns last index of "\"
         Dim name As String
-        name = pFilePath.Substring(byteCopy) '' Extract Name
+        name = Path.GetFileName(pFilePath) '' Extract Name
         ' glbPathToIcons is joined to the name with no separator, so it must end with one.
         If File.Exists(toImageRef & name) Then
             If MessageBox.Show(Me, "Der findes allerede en fil med dette navn '" & name & "'. Brug eksisterende?" _
@@ -251,8 +248,7 @@ Public Class UserControlPropertyPage
             ' reaches the text box.
             Dim img As Image = Image.FromFile(pImage) 'Loads picture into temp memory
             'Replace to the new Image for the skin picture 
-            Dim bytCopy As Integer = pImage.LastIndexOf("\") + 1 'Returns last index of "\"
-            Dim name As String = pImage.Substring(bytCopy) '' Extract Name
+            Dim name As String = Path.GetFileName(pImage) '' Extract Name
 
             ' Only the file name is stored, not the folder.
             glbTN.IconPath = name

@@ -303,6 +303,8 @@ Public Class IniFile
     Private Sub WriteHashToFile()
         Dim FileStram As FileStream = New FileStream(glbFilePath, FileMode.Create, FileAccess.Write, FileShare.None)
         Dim sWriter As New StreamWriter(FileStram, System.Text.Encoding.Default)
+        ' CR LF on every platform, as ReadHashFromFile splits on it.
+        sWriter.NewLine = vbCrLf
         Dim key As Object
         For Each key In IniHash.Keys
             sWriter.WriteLine(key.ToString & CONSTDELIMITER & (IniHash.Item(key)).ToString)

@@ -1,0 +1,70 @@
+Imports System.IO
+Imports LandeVik.UserControls
+Imports Sydalor.Util.DataLayer
+Imports Xunit
+
+''' <summary>Files the user chooses or the program writes: list export, invoice, the map's pictures.</summary>
+Public Class FilTests
+
+    <Fact>
+    Public Sub EnListeEksporteresOgAabnesGennemAppstart()
+        OnUi(Sub()
+                 Dim main As frmMain = Hovedvindue()
+                 Dim skaerm As New UserControlStatusClient(main) With {.packetSender = MasterTests.Link(main)}
+                 main.ShowInRightPanel(skaerm)
+                 skaerm.UserControlCheckedListBoxAutomater1.SelectAll()
+                 skaerm.ButtonUpdate.PerformClick()
+                 Assert.True(Vent(Function() skaerm.ListViewStatusClient.Items.Count = 3))
+
+                 Dim mappe As String = NyMappe()
+                 Dim aabnet As String = Path.Combine(mappe, "aabnet.txt")
+                 Dim opener As String = Path.Combine(mappe, "xdg-open")
+                 File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" > '" & aabnet & "'" & vbLf)
+                 Process.Start("chmod", "+x '" & opener & "'").WaitForExit()
+                 Dim sti As String = Environment.GetEnvironmentVariable("PATH")
+                 Environment.SetEnvironmentVariable("PATH", mappe & ":" & sti)
+                 Try
+                     SvarFilDialog(Path.Combine(mappe, "status"))
+                     Dim menu As ContextMenu = skaerm.ListViewStatusClient.ContextMenu
+                     menu.MenuItems.Cast(Of MenuItem).First(Function(m) m.Text = "Eksporter alle").PerformClick()
+                     Assert.True(Vent(Function() File.Exists(aabnet) AndAlso New FileInfo(aabnet).Length > 0, 20000))
+                 Finally
+                     Environment.SetEnvironmentVariable("PATH", sti)
+                 End Try
+
+                 Dim csv As String = Path.Combine(mappe, "status.csv")
+                 Assert.Equal(csv, File.ReadAllText(aabnet).Trim())
+                 Dim linjer As String() = File.ReadAllLines(csv)
+                 Assert.Equal(4, linjer.Length)
+                 Assert.StartsWith("Automat;230V;", linjer(0))
+                 Assert.StartsWith("Automat 1;OK;", linjer(1))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EtValgtIkonKopieresOgVisesPaaKortet()
+        OnUi(Sub()
+                 Dim main As frmMain = Hovedvindue()
+                 Dim trae As usrTreeView = main.Controls.OfType(Of Panel).First(Function(p) p.Dock = DockStyle.Left).Controls.OfType(Of usrTreeView).First()
+                 trae.setSelectedNode(2)
+                 trae.mnuProperties.PerformClick()
+                 Dim side As UserControlPropertyPage = DirectCast(HoejrePanel(main), UserControlPropertyPage)
+                 Dim billede As String = Path.Combine(NyMappe(), "ikon" & Guid.NewGuid().ToString("N") & ".jpg")
+                 Using bmp As New Bitmap(16, 16)
+                     bmp.Save(billede, Imaging.ImageFormat.Jpeg)
+                 End Using
+
+                 SvarFilDialog(billede)
+                 side.ButtonChangeIconBilled.PerformClick()
+                 Assert.Equal(Path.GetFileName(billede), side.TextBoxIconPath.Text)
+                 Assert.True(File.Exists(glbPathToIcons & Path.GetFileName(billede)))
+                 side.ButtonStamdataSave.PerformClick()
+
+                 trae.setSelectedNode(1)
+                 main.ShowNavigationInRightPanel()
+                 Dim kort As UserControlNavigation = DirectCast(HoejrePanel(main), UserControlNavigation)
+                 Assert.NotNull(kort.PanelNavigation.Controls.OfType(Of NiveauImage).First(Function(n) n.TreeNode.ID = 2).Image)
+             End Sub)
+    End Sub
+
+End Class
