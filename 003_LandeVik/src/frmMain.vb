@@ -27,6 +27,7 @@ Public Class frmMain
     Private mClients As clsClientsCollection
     Private mTray As TrayIconClass
     Private mHint As Hint
+    Private mHintPunkt As MenuItem
     Private mVisning As Visningsrettigheder
     Private mTakstTyper As SortedList(Of String, TakstTyper)
     Private mAdgang As VIEWDataBaseAdgangNy
@@ -58,6 +59,8 @@ Public Class frmMain
         OpenDBCustomer()
         LoadTransActionCompany()
         glb_Global_Commands = New Classes.Global_Commands(Global_Command.HentAlle())
+        ' Receipts are offered once the installation has saved a receipt layout.
+        glb_useKvittering = PrintKvitteringData.LoadData("kvittering").isValid
         mTakstTyper = Sydalor.Util.DataLayer.TakstTyper.Hent()
         For Each lDevice As Devices In Devices.HentAlle()
             mAutomater(lDevice.ID) = lDevice.Name
@@ -83,6 +86,7 @@ Public Class frmMain
     Private Sub frmMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         mOutlook.ShowTreeView(0, True)
         mTreeView.LoadTreeView(mNavigation, mPropertyPage)
+        mTreeView.Enabled = True
         ' The map starts at the top of the site.
         If mTreeView.oTv.Nodes.Count > 0 Then
             mTreeView.oTv.SelectedNode = Nothing
@@ -124,6 +128,7 @@ Public Class frmMain
                     lItem.Text = VareStatistik.userInter.StatistikName()
                 End If
                 AddHandler lItem.Select, AddressOf MenuPunkt_Select
+                AddHandler lItem.DrawItem, AddressOf MenuPunkt_DrawItem
                 lContext.MenuItems.Add(lItem)
             Next
             If lContext.MenuItems.Count = 0 Then Continue For
@@ -143,8 +148,19 @@ Public Class frmMain
         Return lBillede
     End Function
 
+    ''' <summary>Mono raises Select only for the items of a sub-menu: an item drawn as selected shows its help too, once.</summary>
+    Private Sub MenuPunkt_DrawItem(sender As Object, e As DrawItemEventArgs)
+        Dim lValgt As Boolean = (e.State And DrawItemState.Selected) <> 0
+        If lValgt AndAlso sender IsNot mHintPunkt Then
+            MenuPunkt_Select(sender, e)
+        ElseIf Not lValgt AndAlso sender Is mHintPunkt Then
+            mHintPunkt = Nothing
+        End If
+    End Sub
+
     Private Sub MenuPunkt_Select(sender As Object, e As EventArgs)
         Dim lItem As DORRAVEX.ODMenuItem = DirectCast(sender, DORRAVEX.ODMenuItem)
+        mHintPunkt = lItem
         Dim lPos As Point = PointToClient(Cursor.Position)
         Try
             If mHint IsNot Nothing Then mHint.Dispose()
@@ -235,13 +251,6 @@ Public Class frmMain
         Close()
     End Sub
 
-    Private Sub mTitel_Maximize_Click() Handles mTitel.Maximize_Click
-        WindowState = If(WindowState = FormWindowState.Maximized, FormWindowState.Normal, FormWindowState.Maximized)
-    End Sub
-
-    Private Sub mTitel_Minimize_Click() Handles mTitel.Minimize_Click
-        WindowState = FormWindowState.Minimized
-    End Sub
 #End Region
 
 #Region "MainFormInterface"
@@ -350,15 +359,32 @@ Public Class frmMain
     Public Sub ShowInRightPanel(ByVal returnControl As MainUserinterface) Implements MainFormInterface.ShowInRightPanel
         Dim lSkaerm As UserControl = returnControl.ChangeMaster(mAdgang.DatabaseNavn, mChangeAt)
         If lSkaerm Is Nothing Then Exit Sub
+        ' The screen that leaves is hidden, and the one that comes is shown, so each saves its
+        ' list's column widths when it leaves.
+        For Each lForrige As Control In mPanelHoejre.Controls
+            lForrige.Visible = False
+        Next
         mPanelHoejre.Controls.Clear()
+        lSkaerm.Visible = False
         lSkaerm.Dock = DockStyle.Fill
         mPanelHoejre.Controls.Add(lSkaerm)
+        lSkaerm.Visible = True
     End Sub
 
-    ''' <summary>Shows the map again with the background of the chosen tree node.</summary>
+    ''' <summary>
+    ''' The map background of the tree node in "Egenskaber": the chosen picture is copied beside the
+    ''' program and named in the node and the page, whose "Gem" stores it.
+    ''' </summary>
     Public Sub Baggrundsbillede() Implements MainFormInterface.Baggrundsbillede
-        If glbTN IsNot Nothing Then mTreeView.setSelectedNode(glbTN.ID)
-        ShowNavigationInRightPanel()
+        If glbTN Is Nothing Then Exit Sub
+        Using lDialog As New OpenFileDialog With {.Filter = "Billeder|*.jpg;*.jpeg;*.png;*.bmp;*.gif"}
+            If lDialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            Dim lNavn As String = IO.Path.GetFileName(lDialog.FileName)
+            IO.Directory.CreateDirectory(glbPathToBgImage)
+            If lDialog.FileName <> glbPathToBgImage & lNavn Then IO.File.Copy(lDialog.FileName, glbPathToBgImage & lNavn, True)
+            glbTN.ImagePath = lNavn
+            mPropertyPage.TextBoxImagePath.Text = lNavn
+        End Using
     End Sub
 
     Public Function GetAutomatNameByID(ByVal pDevice_ID As Long) As String Implements MainFormInterface.GetAutomatNameByID, CommunicationStatusInt.GetAutomatNameByID

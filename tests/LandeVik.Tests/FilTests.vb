@@ -9,11 +9,7 @@ Public Class FilTests
     <Fact>
     Public Sub EnListeEksporteresOgAabnesGennemAppstart()
         OnUi(Sub()
-                 Dim main As frmMain = Hovedvindue()
-                 Dim skaerm As New UserControlStatusClient(main) With {.packetSender = MasterTests.Link(main)}
-                 main.ShowInRightPanel(skaerm)
-                 skaerm.UserControlCheckedListBoxAutomater1.SelectAll()
-                 skaerm.ButtonUpdate.PerformClick()
+                 Dim skaerm As UserControlStatusClient = MasterTests.StatusSkaerm(Hovedvindue())
                  Assert.True(Vent(Function() skaerm.ListViewStatusClient.Items.Count = 3))
 
                  Dim mappe As String = NyMappe()

@@ -33,14 +33,19 @@ Public Class MasterTests
              End Sub)
     End Sub
 
+    ''' <summary>The status screen, shown, with the hardware status of every machine asked for.</summary>
+    Friend Shared Function StatusSkaerm(ByVal pMain As frmMain) As UserControlStatusClient
+        Dim skaerm As New UserControlStatusClient(pMain) With {.packetSender = Link(pMain)}
+        pMain.ShowInRightPanel(skaerm)
+        skaerm.UserControlCheckedListBoxAutomater1.SelectAll()
+        skaerm.ButtonUpdate.PerformClick()
+        Return skaerm
+    End Function
+
     <Fact>
     Public Sub HardwarestatusVisesIStatusskaermen()
         OnUi(Sub()
-            Dim main As frmMain = Hovedvindue()
-            Dim skaerm As New UserControlStatusClient(main) With {.packetSender = Link(main)}
-            main.ShowInRightPanel(skaerm)
-            skaerm.UserControlCheckedListBoxAutomater1.SelectAll()
-            skaerm.ButtonUpdate.PerformClick()
+            Dim skaerm As UserControlStatusClient = StatusSkaerm(Hovedvindue())
 
             Assert.True(Vent(Function() Raekke(skaerm.ListViewStatusClient, 1, 2) = "OK"))
             Assert.Equal("Fejl", Raekke(skaerm.ListViewStatusClient, 1, 3))

@@ -1,3 +1,5 @@
+Imports System.IO
+Imports System.Reflection
 Imports LandeVik.UserControls
 Imports Xunit
 
@@ -60,6 +62,7 @@ Public Class StartTests
         OnUi(Sub()
             Dim main As frmMain = Hovedvindue()
             Dim tree As usrTreeView = main.Controls.OfType(Of Panel).First(Function(p) p.Dock = DockStyle.Left).Controls.OfType(Of usrTreeView).First()
+            Assert.True(tree.oTv.Enabled)
             tree.setSelectedNode(1)
             main.ShowNavigationInRightPanel()
             Vent(Function() False, 500)
@@ -78,6 +81,60 @@ Public Class StartTests
                  Assert.Equal("2", udcheck.TextBoxDevice_ID.Text)
                  Assert.Equal("5150", udcheck.TextBoxBilletNr.Text)
                  Assert.Equal("AB12345", udcheck.TextBoxRegnr.Text)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EtMenupunktUnderMusenViserSinHjaelp()
+        OnUi(Sub()
+                 Dim main As frmMain = Hovedvindue()
+                 Dim punkt As DORRAVEX.ODMenuItem = main.Menuer(HeaderClass.HeaderMenu.Statistik).MenuItems.Cast(Of DORRAVEX.ODMenuItem).First(Function(m) m.Text = "Korttyper")
+                 ' Under Mono, the mouse over an entry of an open menu draws that entry as selected.
+                 Using billede As New Bitmap(200, 22), g As Graphics = Graphics.FromImage(billede)
+                     GetType(MenuItem).GetMethod("OnDrawItem", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(punkt,
+                         {New DrawItemEventArgs(g, SystemFonts.MenuFont, New Rectangle(0, 0, 200, 22), punkt.Index, DrawItemState.Selected)})
+                 End Using
+
+                 Assert.Contains("Statistik pr. korttype.", main.Controls.OfType(Of Hint).Single().Controls.OfType(Of TextBox).First().Text)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BaggrundsbilledetGemmesINodenOgVisesPaaKortet()
+        OnUi(Sub()
+                 Dim main As frmMain = Hovedvindue()
+                 Dim trae As usrTreeView = main.Controls.OfType(Of Panel).First(Function(p) p.Dock = DockStyle.Left).Controls.OfType(Of usrTreeView).First()
+                 trae.setSelectedNode(1)
+                 trae.mnuProperties.PerformClick()
+                 Dim side As UserControlPropertyPage = DirectCast(HoejrePanel(main), UserControlPropertyPage)
+                 Dim billede As String = Path.Combine(NyMappe(), "plan.png")
+                 Using bmp As New Bitmap(40, 30)
+                     bmp.Save(billede, Imaging.ImageFormat.Png)
+                 End Using
+
+                 SvarFilDialog(billede)
+                 side.ButtonImagePath.PerformClick()
+                 Assert.Equal("plan.png", side.TextBoxImagePath.Text)
+                 side.ButtonStamdataSave.PerformClick()
+                 Assert.Equal("plan.png", Koer("SELECT ImagePath FROM TreeViewItems WHERE ID = 1"))
+
+                 trae.setSelectedNode(2)
+                 trae.setSelectedNode(1)
+                 main.ShowNavigationInRightPanel()
+                 Assert.Equal(New Size(40, 30), DirectCast(HoejrePanel(main), UserControlNavigation).PanelNavigation.BackgroundImage.Size)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub KolonnebreddenGemmesNaarEnAndenSkaermVises()
+        OnUi(Sub()
+                 Dim main As frmMain = Hovedvindue()
+                 Dim skaerm As UserControlStatusClient = MasterTests.StatusSkaerm(main)
+                 Assert.True(Vent(Function() skaerm.ListViewStatusClient.Columns.Count > 1))
+                 skaerm.ListViewStatusClient.Columns(1).Width = 177
+
+                 main.ShowNavigationInRightPanel()
+                 Assert.Equal(177, GetColumnWidth("USERCONTROLSTATUSCLIENT", skaerm.ListViewStatusClient.Columns(1).Text))
              End Sub)
     End Sub
 

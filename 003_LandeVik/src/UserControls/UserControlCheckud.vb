@@ -314,7 +314,7 @@ Public Class UserControlCheckud
     ''' </summary>
     Private Sub CalcTidPris(ByRef pchkData As CheckoutData)
         TextBoxIncheckTid.Text = pchkData.inTime.ToString("dd-MM-yyyy HH:mm:ss")
-        TextBoxRegnr.Text = pchkData.runNr.ToString
+        TextBoxRegnr.Text = pchkData.regNbr
 
         'check om der allerede er beregnet, evt når der er valgt fast tid, ellers en beregning af takst
         If mParkeringsTid Is Nothing Then

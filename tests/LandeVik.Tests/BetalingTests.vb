@@ -1,0 +1,59 @@
+Imports System.IO
+Imports LandeVik.UserControls
+Imports Xunit
+
+''' <summary>Payments: the manual check-out's price and a payment's receipt.</summary>
+Public Class BetalingTests
+
+    <Fact>
+    Public Sub EnUdcheckningMedIndtastetTidFaarTakstensPris()
+        OnUi(Sub()
+                 Dim main As frmMain = Hovedvindue()
+                 Dim igaar As Date = Today.AddDays(-1)
+                 Dim ind As String = igaar.ToString("dd-MM-yyyy") & " 08:00:00"
+                 Koer("DELETE FROM Price WHERE GroupID = 1")
+                 Koer("DELETE FROM Pris WHERE Group_ID = 1")
+                 Koer("INSERT INTO Price (GroupID, DayOfWeek, FromHour, ToHour, Price) VALUES (1, N'" & igaar.DayOfWeek.ToString & "', 0, 23, 12)")
+                 Koer("INSERT INTO Pris (Group_ID, Pris, Tid) VALUES (1, 12, 60)")
+                 Koer("INSERT INTO Incheck (DeviceID, CardNbr, TransactionTimeStampDT, TransactionTimeStamp, RunningNbr, regnumber) " &
+                      "VALUES (2, N'4571000000006160', CONVERT(DATETIME, '" & ind & "', 105), N'" & ind & "', N'6160', N'CD67890')")
+                 main.ShowCheckOut(2, "6160", "CD67890", "1", ind, Nothing)
+                 Dim udcheck As UserControlCheckud = DirectCast(HoejrePanel(main), UserControlCheckud)
+
+                 udcheck.TextBoxDato.Text = igaar.ToString("yyMMdd")
+                 udcheck.TextBoxTid.Text = "1000"
+                 udcheck.ButtonTidOK.PerformClick()
+
+                 Assert.Equal("24", udcheck.lbPris.Text)
+                 Assert.Equal("2:00", udcheck.lbBetaltTid.Text)
+                 Assert.Equal("CD67890", udcheck.TextBoxRegnr.Text)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EnBetalingFaarKvitteringNaarEtLayoutErGemt()
+        OnUi(Sub()
+                 Dim main As frmMain = Hovedvindue()
+                 Using layout As New FormKvittering("LANDEVIK_KUNDE", False)
+                     layout.Show()
+                     layout.ButtonSave.PerformClick()
+                 End Using
+                 ' The program started again reads the saved layout.
+                 Using igen As New frmMain
+                 End Using
+                 Koer("INSERT INTO mobilPayment (device, OrderID, paytime, amount100, parktime, transactionID, regNumber, startTid, slutTid) " &
+                      "VALUES (1, N'MP4711', GETDATE(), 4500, 60, N'T4711', N'EF12345', GETDATE(), GETDATE())")
+                 Dim skaerm As New UserControlMobilePay(main)
+                 main.ShowInRightPanel(skaerm)
+                 skaerm.ButtonOK.PerformClick()
+                 skaerm.ListViewHaendelsesLog.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "MP4711").Selected = True
+
+                 Assert.True(skaerm.mPrintKvit.Visible)
+                 skaerm.mPrintKvit.PerformClick()
+                 Dim kvittering As String = File.ReadAllText(Path.Combine(Environ("TEMP"), "print.html"))
+                 Assert.Contains("EF12345", kvittering)
+                 Assert.Contains("45,00 DKK", kvittering)
+             End Sub)
+    End Sub
+
+End Class
