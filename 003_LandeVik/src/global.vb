@@ -383,6 +383,57 @@ Public Module [global]
         End If
         Return True
     End Function
+
+    ''' <summary>
+    ''' The date of a box with the mask "00/00/0000", read as day/month/year as the mask shows it,
+    ''' or Nothing when it is not a date, as ValidateText gives it (Mono has no ValidateText).
+    ''' </summary>
+    Public Function MaskeDato(ByVal pBox As MaskedTextBox) As Object
+        Dim lDato As Date
+        If Date.TryParseExact(pBox.Text, "dd/MM/yyyy", Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, lDato) Then Return lDato
+        Return Nothing
+    End Function
+#End Region
+
+#Region "Gitter"
+    ' Mono's DataGridView throws when the new row of a grid bound to a list is typed into, or when
+    ' the list grows while bound: such grids show their list unbound, each row holding its item in
+    ' Tag and the values of the columns' DataPropertyName.
+
+    ''' <summary>Shows the items of the list as the grid's rows.</summary>
+    Public Sub VisIGitter(ByVal pGitter As DataGridView, ByVal pListe As IList)
+        pGitter.Rows.Clear()
+        For Each lItem As Object In pListe
+            Dim lRaekke As DataGridViewRow = pGitter.Rows(pGitter.Rows.Add())
+            lRaekke.Tag = lItem
+            For Each lKolonne As DataGridViewColumn In pGitter.Columns
+                lRaekke.Cells(lKolonne.Index).Value = CallByName(lItem, lKolonne.DataPropertyName, CallType.Get)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>Fills the list from the grid's rows, in their order; a typed row gets a new item.</summary>
+    Public Sub LaesFraGitter(ByVal pGitter As DataGridView, ByVal pListe As IList, ByVal pNyt As Func(Of Object))
+        pGitter.EndEdit()
+        pListe.Clear()
+        For Each lRaekke As DataGridViewRow In pGitter.Rows
+            If lRaekke.IsNewRow Then Continue For
+            If lRaekke.Tag Is Nothing Then lRaekke.Tag = pNyt()
+            For Each lKolonne As DataGridViewColumn In pGitter.Columns
+                Dim lVaerdi As Object = lRaekke.Cells(lKolonne.Index).Value
+                If lVaerdi Is Nothing Then Continue For
+                ' Mono leaves the shown text of a combo with a value member in the cell.
+                Dim lValg As DataGridViewComboBoxColumn = TryCast(lKolonne, DataGridViewComboBoxColumn)
+                If lValg IsNot Nothing AndAlso lValg.DataSource IsNot Nothing Then
+                    For Each lMulig As Object In DirectCast(lValg.DataSource, IList)
+                        If lVaerdi.Equals(CallByName(lMulig, lValg.DisplayMember, CallType.Get)) Then lVaerdi = CallByName(lMulig, lValg.ValueMember, CallType.Get)
+                    Next
+                End If
+                CallByName(lRaekke.Tag, lKolonne.DataPropertyName, CallType.Let, lVaerdi)
+            Next
+            pListe.Add(lRaekke.Tag)
+        Next
+    End Sub
 #End Region
 
     ''' <summary>

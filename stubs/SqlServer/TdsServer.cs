@@ -376,7 +376,8 @@ class TokenWriter
         B(0x81); U16(r.FieldCount);
         for (int i = 0; i < r.FieldCount; i++)
         {
-            var t = types[i] = r.GetFieldType(i);
+            // A date column goes out as SQL Server's datetime, which the readers' GetDateTime takes.
+            var t = types[i] = r.GetFieldType(i) == typeof(DateOnly) ? typeof(DateTime) : r.GetFieldType(i);
             I32(0); U16(0x0009); // user type; nullable, updateable unknown
             byte code = TypeOf(t);
             B(code);
@@ -401,6 +402,7 @@ class TokenWriter
         for (int i = 0; i < types.Length; i++)
         {
             object v = r.IsDBNull(i) ? null : r.GetValue(i);
+            if (v is DateOnly d0) v = d0.ToDateTime(TimeOnly.MinValue);
             switch (TypeOf(types[i]))
             {
                 case 0x26:

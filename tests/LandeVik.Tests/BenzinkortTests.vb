@@ -54,9 +54,12 @@ Public Class BenzinkortTests
                  End If
                  Dim skaerm As UserControlCreditCards = Afregn(main)
 
+                 Dim mappe As String = Path.GetDirectoryName(IniFile.DataPath.GetDataPath("Faktura\x"))
+                 Dim foer As String() = Directory.GetFiles(mappe)
                  skaerm.ContextMenuListView.MenuItems.Cast(Of MenuItem).First(Function(m) m.Text = "Udskriv faktura").PerformClick()
 
-                 Dim fil As String = Directory.GetFiles(Path.GetDirectoryName(IniFile.DataPath.GetDataPath("Faktura\x")), nummer & " *.htm").Single()
+                 Dim fil As String = Directory.GetFiles(mappe).Except(foer).Single()
+                 Assert.StartsWith(nummer & " ", Path.GetFileName(fil))
                  Assert.Contains("Q8 Danmark", File.ReadAllText(fil))
                  Assert.Equal(nummer + 1, FakturaNr.HentAlle("1 = 1").Cast(Of FakturaNr).First().FakturaNr)
              End Sub)

@@ -58,6 +58,19 @@ Module Program
         End Using
     End Function
 
+    ''' <summary>Does the work, answering each message box it shows with OK, as the user does.</summary>
+    Public Sub SvarOK(ByVal pArbejde As Action)
+        Using svar As New Timer With {.Interval = 200}
+            AddHandler svar.Tick, Sub()
+                                      For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                          If f.GetType().Name.Contains("MessageBox") Then f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                      Next
+                                  End Sub
+            svar.Start()
+            pArbejde()
+        End Using
+    End Sub
+
     ''' <summary>A new folder under the temporary folder.</summary>
     Public Function NyMappe() As String
         Dim lMappe As String = IO.Path.Combine(IO.Path.GetTempPath(), "lv" & Guid.NewGuid().ToString("N"))

@@ -24,6 +24,11 @@ Public Class UserControlAutoUdchkStop
         InitializeComponent()
 
         ' Tilføj eventuel initialisering efter InitializeComponent().
+        ' The binding sources hold the two lists, which the grids show unbound (VisIGitter).
+        AutoUdUgeBindingSource.DataSource = listUge
+        AutoUdDatoBindingSource.DataSource = listDato
+        dgvAutoChkUge.DataSource = Nothing
+        dgvAutoChkDato.DataSource = Nothing
 
     End Sub
 
@@ -182,14 +187,17 @@ Public Class UserControlAutoUdchkStop
             rs.Close()
 
         End If
+        VisIGitter(dgvAutoChkUge, listUge)
+        VisIGitter(dgvAutoChkDato, listDato)
 
     End Sub
 
     Private Sub btnGem_Click(sender As Object, e As EventArgs) Handles btnGem.Click
         Dim sBase As Sydalor.Util.Data.SolBase = Sydalor.Util.Data.SolBase.GetInstance
 
-        ' Commits a pending edit in the date grid so the bound list holds it before saving.
-        dgvAutoChkDato.EndEdit()
+        ' The lists take what the grids show, pending edits included, before saving.
+        LaesFraGitter(dgvAutoChkUge, listUge, Function() New AutoUdStopData)
+        LaesFraGitter(dgvAutoChkDato, listDato, Function() New AutoUdStopData)
 
         Dim list As IList = AutoUdUgeBindingSource.List
         For Each data As AutoUdStopData In list

@@ -79,6 +79,7 @@ Public Class UserControlTrafikInformationSkilte
         ' The schedule and sort state are reset so a new master does not show the previous
         ' schedule.
         dtList.Clear()
+        dgvSkilte.Rows.Clear()
         dir = System.Windows.Forms.SortOrder.None
         sortCol = -1
 
@@ -163,6 +164,7 @@ Public Class UserControlTrafikInformationSkilte
             sqldr.Close()
 
         End If
+        VisIGitter(dgvSkilte, dtList)
 
     End Sub
 
@@ -191,6 +193,7 @@ Public Class UserControlTrafikInformationSkilte
 
     Private Sub btnOptaget_Click(sender As Object, e As EventArgs) Handles btnOptaget.Click
 
+        LaesFraGitter(dgvSkilte, dtList, Function() New DagTid)
         If dgvSkilte.Rows.Count > 0 Then
 
             Dim bc As Color = Color.FromKnownColor(dgvSkilte.Rows.Item(0).Cells(0).Style.BackColor.ToKnownColor)
@@ -294,8 +297,9 @@ Public Class UserControlTrafikInformationSkilte
             Me.SlutDataColumn.Items.Add(i)
         Next
 
-        ' This replaces the designer's binding to DagTidBindingSource with dtList itself.
-        Me.dgvSkilte.DataSource = dtList
+        ' The grid is not bound (VisIGitter, LaesFraGitter); typed levels are numbers as in DagTid.
+        Me.dgvSkilte.DataSource = Nothing
+        Me.ValDataColumn.ValueType = GetType(Integer)
     End Sub
 
     Private Sub dgvSkilte_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dgvSkilte.CellValidating

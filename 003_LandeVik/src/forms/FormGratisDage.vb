@@ -132,12 +132,12 @@ Public Class FormGratisDage
     End Sub
 
     Private Function IsFieldsValid() As Boolean
-        ' ValidateText returns Nothing when the masked text does not parse as a Date, so an
+        ' MaskeDato returns Nothing when the masked text does not parse as a Date, so an
         ' incomplete or impossible date fails here.
         If ComboBoxGroup_ID.SelectedIndex <> -1 Then
             If Not IsNumeric(ComboBoxGroup_ID.Text) Then
                 Return False
-            ElseIf mtbDate.ValidateText() Is Nothing Then
+            ElseIf MaskeDato(mtbDate) Is Nothing Then
                 Return False
             Else
                 Return True
@@ -216,7 +216,7 @@ Public Class FormGratisDage
         condition.Append(Sydalor.Util.DataLayer.FreeDays.Variable.Group_ID.ToString() & " = " & CDbl(ComboBoxGroup_ID.Text).ToString(CultureInfo.InvariantCulture) & " AND ")
         ' Style 105 in SQL Server CONVERT reads dd-mm-yyyy, which matches the format string, so 3
         ' May 2024 is sent as '03-05-2024'.
-        condition.Append(FreeDays.Variable.DateOfFreeDay.ToString() & " =CONVERT(datetime, '" & CType(mtbDate.ValidateText(), Date).ToString("dd-MM-yyyy") & "',105)")
+        condition.Append(FreeDays.Variable.DateOfFreeDay.ToString() & " =CONVERT(datetime, '" & CType(MaskeDato(mtbDate), Date).ToString("dd-MM-yyyy") & "',105)")
 
         arrFreedays = FreeDays.HentAlle(condition.ToString())
         ' Zero rows for this group and date means a new free day; otherwise the first match is
@@ -225,11 +225,11 @@ Public Class FormGratisDage
             Dim lngValue As Long
             Long.TryParse(ComboBoxGroup_ID.Text, lngValue)
             ' Only the date part is stored, so the equality lookup above can find this row again.
-            myFreedays = New FreeDays(CType(mtbDate.ValidateText(), Date).Date, TextBoxFreeDay.Text, lngValue)
+            myFreedays = New FreeDays(CType(MaskeDato(mtbDate), Date).Date, TextBoxFreeDay.Text, lngValue)
         Else
             myFreedays = arrFreedays(0)
             With myFreedays
-                .DateOfFreeDay = CType(mtbDate.ValidateText(), Date).Date
+                .DateOfFreeDay = CType(MaskeDato(mtbDate), Date).Date
                 .Freeday = TextBoxFreeDay.Text
             End With
         End If

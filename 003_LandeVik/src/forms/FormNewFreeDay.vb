@@ -41,10 +41,10 @@ Public Class FormNewFreeDay
 	End Sub
 
 	Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
-		' ValidateText is Nothing for unparsable dates, and the click then does nothing. A start
+		' MaskeDato is Nothing for unparsable dates, and the click then does nothing. A start
 		' after the end still closes the form unsaved.
-		If mtbFromDate.ValidateText IsNot Nothing AndAlso _
-		 mtbToDate.ValidateText IsNot Nothing AndAlso _
+		If MaskeDato(mtbFromDate) IsNot Nothing AndAlso _
+		 MaskeDato(mtbToDate) IsNot Nothing AndAlso _
 		 ListBoxGroup_ID.SelectedItems.Count >= 1 Then
 			Dim ALGroups As New List(Of Long)
 			For Each i In ListBoxGroup_ID.SelectedItems
@@ -53,8 +53,8 @@ Public Class FormNewFreeDay
 			If ALGroups.Count >= 1 Then
 
 				OpenDBCustomer()
-				Dim FromDate As Date = mtbFromDate.ValidateText
-				Dim ToDate As Date = mtbToDate.ValidateText
+				Dim FromDate As Date = MaskeDato(mtbFromDate)
+				Dim ToDate As Date = MaskeDato(mtbToDate)
 				Do While FromDate <= ToDate
 					' Style 105 reads dd-mm-yyyy, so this format must stay dd-MM-yyyy or the wrong
 					' day matches.
