@@ -56,7 +56,6 @@ Public Class frmMain
         CloseDBLandeVik()
 
         ' From the customer database: card prefixes, command texts, tariffs and the machines.
-        OpenDBCustomer()
         LoadTransActionCompany()
         glb_Global_Commands = New Classes.Global_Commands(Global_Command.HentAlle())
         ' Receipts are offered once the installation has saved a receipt layout.

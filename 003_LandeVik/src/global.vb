@@ -108,10 +108,15 @@ Public Module [global]
         End SyncLock
         Return yRetVal
     End Function
+    ''' <summary>
+    ''' Closes the central database. The one shared connection reopens the last catalog it had, so
+    ''' the customer's is opened again for the screens that follow.
+    ''' </summary>
     Public Sub CloseDBLandeVik()
         SyncLock (glbSolBaseLandeVik)
             glbSolBaseLandeVik.Close()
         End SyncLock
+        OpenDBCustomer()
     End Sub
 
     ''' <summary>

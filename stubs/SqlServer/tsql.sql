@@ -5,7 +5,8 @@ SET search_path TO tsql, public;
 -- SQL Server turns 0 and 1 into bit wherever a bit is wanted.
 UPDATE pg_cast SET castcontext = 'i' WHERE castsource = 'int4'::regtype AND casttarget = 'bool'::regtype;
 
-CREATE FUNCTION getdate() RETURNS timestamp(3) LANGUAGE sql STABLE AS $$ SELECT localtimestamp(3) $$;
+-- In 10 ms steps, which SQL Server's datetime (1/300 s) holds exactly: a time read back compares equal.
+CREATE FUNCTION getdate() RETURNS timestamp(3) LANGUAGE sql STABLE AS $$ SELECT localtimestamp(2) $$;
 CREATE FUNCTION scope_identity() RETURNS bigint LANGUAGE sql AS $$ SELECT lastval() $$;
 CREATE FUNCTION len(text) RETURNS int LANGUAGE sql IMMUTABLE AS $$ SELECT length(rtrim($1)) $$;
 CREATE FUNCTION len(bigint) RETURNS int LANGUAGE sql IMMUTABLE AS $$ SELECT length($1::text) $$;
@@ -54,6 +55,9 @@ CREATE FUNCTION dateadd(u text, n int, d timestamp) RETURNS timestamp(3) LANGUAG
     WHEN u IN ('second', 'ss', 's') THEN interval '1 second'
   END $$;
 CREATE FUNCTION dateadd(u text, n int, d text) RETURNS timestamp(3) LANGUAGE sql STABLE AS $$ SELECT dateadd(u, n, tsql_dt(d)) $$;
+-- A number as a date is that many days after 1900-01-01, as in DATEADD(dd, DATEDIFF(dd, 0, x), 0).
+CREATE FUNCTION datediff(u text, a int, b timestamp) RETURNS int LANGUAGE sql IMMUTABLE AS $$ SELECT datediff(u, timestamp '1900-01-01' + a * interval '1 day', b) $$;
+CREATE FUNCTION dateadd(u text, n int, d int) RETURNS timestamp(3) LANGUAGE sql IMMUTABLE AS $$ SELECT dateadd(u, n, timestamp '1900-01-01' + d * interval '1 day') $$;
 
 -- SUM keeps the type of what it adds up (SQL Server: SUM of int is int, of bigint bigint).
 CREATE AGGREGATE tsql_sum(int4) (SFUNC = int4pl, STYPE = int4);

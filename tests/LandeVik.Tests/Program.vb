@@ -58,6 +58,27 @@ Module Program
         End Using
     End Function
 
+    ''' <summary>Chooses a menu item of the main window whose dialog the user then works in.</summary>
+    Public Sub IDialog(Of T As Form)(ByVal pMain As frmMain, ByVal pMenu As HeaderClass.HeaderMenu, ByVal pPunkt As String, ByVal pArbejde As Action(Of T))
+        Dim fejl As Exception = Nothing
+        Dim svar As New Timer With {.Interval = 200}
+        AddHandler svar.Tick, Sub()
+                                  Dim dialog As T = Application.OpenForms.OfType(Of T).FirstOrDefault()
+                                  If dialog Is Nothing Then Return
+                                  svar.Dispose()
+                                  Try
+                                      pArbejde(dialog)
+                                  Catch ex As Exception
+                                      fejl = ex
+                                  Finally
+                                      dialog.Close()
+                                  End Try
+                              End Sub
+        svar.Start()
+        pMain.MenuPunkt_Click(pMain.Menuer(pMenu).MenuItems.Cast(Of MenuItem).First(Function(m) m.Text = pPunkt), EventArgs.Empty)
+        If fejl IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(fejl).Throw()
+    End Sub
+
     ''' <summary>Does the work, answering each message box it shows with OK, as the user does.</summary>
     Public Sub SvarOK(ByVal pArbejde As Action)
         Using svar As New Timer With {.Interval = 200}

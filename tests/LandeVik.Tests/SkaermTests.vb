@@ -78,25 +78,49 @@ Public Class SkaermTests
     <Fact>
     Public Sub EnGratisDagSkrevetIFeltetGemmes()
         OnUi(Sub()
-                 Dim main As frmMain = Hovedvindue()
-                 Dim punkt As DORRAVEX.ODMenuItem = main.Menuer(HeaderClass.HeaderMenu.Administration).MenuItems.Cast(Of DORRAVEX.ODMenuItem).First(Function(m) m.Text = "Gratis dage")
                  Dim dato As String = "24-12-" & (Today.Year + 1)
-                 Dim svar As New Timer With {.Interval = 200}
-                 AddHandler svar.Tick, Sub()
-                                           Dim dialog As forms.FormGratisDage = Application.OpenForms.OfType(Of forms.FormGratisDage).FirstOrDefault()
-                                           If dialog Is Nothing Then Return
-                                           svar.Dispose()
-                                           dialog.ComboBoxGroup_ID.SelectedItem = 1L
-                                           dialog.mtbDate.Text = dato
-                                           dialog.TextBoxFreeDay.Text = "Juleaften"
-                                           dialog.ButtonSave.PerformClick()
-                                           dialog.Close()
-                                       End Sub
-                 svar.Start()
-
-                 main.MenuPunkt_Click(punkt, EventArgs.Empty)
+                 IDialog(Of forms.FormGratisDage)(Hovedvindue(), HeaderClass.HeaderMenu.Administration, "Gratis dage",
+                     Sub(dialog)
+                         dialog.ComboBoxGroup_ID.SelectedItem = 1L
+                         dialog.mtbDate.Text = dato
+                         dialog.TextBoxFreeDay.Text = "Juleaften"
+                         dialog.ButtonSave.PerformClick()
+                     End Sub)
 
                  Assert.Equal(1, Koer("SELECT COUNT(*) FROM FreeDays WHERE Group_ID = 1 AND Freeday = N'Juleaften' AND DateOfFreeDay = CONVERT(datetime, '" & dato & "', 105)"))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EnFastUdcheckningstidGemmesForDagen()
+        OnUi(Sub()
+                 Koer("DELETE FROM FastAutoUdcheck")
+                 IDialog(Of forms.FormFastAutoUdcheck)(Hovedvindue(), HeaderClass.HeaderMenu.Administration, "Fast automatisk udcheckning",
+                     Sub(dialog)
+                         dialog.ComboBoxGroup_ID.SelectedIndex = 0
+                         dialog.ComboBoxDayOfWeek.SelectedIndex = 0
+                         dialog.TextBoxTid.Text = "04:30"
+                         dialog.ButtonSave.PerformClick()
+                     End Sub)
+
+                 Assert.Equal(1, Koer("SELECT COUNT(*) FROM FastAutoUdcheck WHERE Group_ID = 1 AND DayOfWeek = N'Monday' AND Tid = N'04:30'"))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SmsTeksterAabnerOgGemmerEnKode()
+        OnUi(Sub()
+                 IDialog(Of FormSMSTekstIndstillinger)(Hovedvindue(), HeaderClass.HeaderMenu.Administration, "SMS tekster",
+                     Sub(dialog)
+                         dialog.TextBoxKode_Enhed_Kode.Text = "47"
+                         dialog.TextBoxKode_Enhed_Enhed.Text = "Automat 47"
+                         dialog.ButtonKode_Enhed_Save.PerformClick()
+                         dialog.ComboBoxKode_Enhed_Valg.SelectedItem = "47 Automat 47"
+                         dialog.TextBoxKode_Enhed_Enhed.Text = "Automat 47 nord"
+                         SvarOK(Sub() dialog.ButtonKode_Enhed_Save.PerformClick())
+                     End Sub)
+
+                 Assert.Equal(1, Koer("SELECT COUNT(*) FROM Kode_Enhed WHERE kode = N'47' AND enhed = N'Automat 47 nord'"))
              End Sub)
     End Sub
 

@@ -99,6 +99,17 @@ Public Class UserControlSpaerreliste
         AddCards()
     End Sub
 
+    ''' <summary>The selected cards leave the block list, which is then shown again with its count.</summary>
+    Private Sub MenuItemRemoveCard_Click(sender As Object, e As EventArgs) Handles MenuItemRemoveCard.Click
+        For Each lvi As ListViewItem In ListViewSpaerreliste.SelectedItems
+            Using cmdDelete As New SqlCommand("DELETE FROM Spaerreliste WHERE CardNumber = @CardNumber", SolBase.GetInstance.DBConnection)
+                cmdDelete.Parameters.AddWithValue("@CardNumber", DirectCast(lvi.Tag, SpaerretKort).CardNr)
+                cmdDelete.ExecuteNonQuery()
+            End Using
+        Next
+        ButtonUpdate_Click(sender, e)
+    End Sub
+
     Private Sub ButtonAdd_Click(sender As Object, e As EventArgs) Handles ButtonAdd.Click
         AddCards()
     End Sub

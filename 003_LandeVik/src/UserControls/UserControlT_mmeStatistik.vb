@@ -327,6 +327,10 @@ Public Class UserControlTømmeStatistik
             ExitProgressBar()
             Return
         End If
+        ' The emptying alarms become emptying rows first, so the count below finds them.
+        For Each lDeviceID As UserControlCheckedListBoxAutomater.SelectedDeviceID In lDeviceIDs
+            UpdatePSAMtommedataTime(lDeviceID)
+        Next
 
         ' The progress maximum is the number of unfilled cells over all fields. Each filled
         ' emptying advances the bar by one.
@@ -736,6 +740,7 @@ Public Class UserControlTømmeStatistik
         ''' </summary>
         Public Function ViewList(ByVal showDetailData As Boolean) As ArrayList
             Dim al As New ArrayList
+            Dim moent As Double = value_DKtomme / 100
             al.Add(device)
             al.Add(tommeTid)
             al.Add(tommeNr)
@@ -754,7 +759,9 @@ Public Class UserControlTømmeStatistik
                 al.Add(value_DKtomme / 100)
                 al.Add(count_DKtomme)
             Else
-                al.Add(value_DKtomme / 100)
+                ' The coin sum the update computed from the coin events, in whole units.
+                moent = coinAmount
+                al.Add(moent)
             End If
             Dim sum As Int64 = 0I
             ' -1 marks a missing column, so a real card total of 0 is still shown.
@@ -766,10 +773,10 @@ Public Class UserControlTømmeStatistik
                 al.Add(debitcardAmount)
                 sum = sum + debitcardAmount
             End If
-            ' Card totals are in whole units and value_DKtomme is in hundredths. For example,
-            ' credit 35 + debit 10 + 12000/100 = 165.
+            ' Card totals and the coin column are in whole units. For example, credit 35 + debit
+            ' 10 + coins 120 = 165.
             If debitcardAmount > -1 Or creditcardAmount > -1 Then
-                al.Add(sum + value_DKtomme / 100)
+                al.Add(sum + moent)
             End If
             Return al
         End Function

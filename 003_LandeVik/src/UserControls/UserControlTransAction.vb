@@ -210,17 +210,24 @@ Public Class UserControlTransAction
 
     End Sub
 
-    ''' <summary>
-    ''' MobilePay has no issuer section. The row list is cleared inside InsertIntoALRowsToListView.
-    ''' </summary>
     Private Sub HentOgVisData_MobilePay()
+        VisMobilBetalinger(Util.DataLayer.MobilPayment.HentCoinStatusByDate(dtpFraDato.Value, dtpTilDato.Value, ComboBoxFraTid.Text, ComboBoxTilTid.Text))
+    End Sub
+
+    Private Sub HentOgVisData_Swipp()
+        VisMobilBetalinger(Util.DataLayer.SwippPayment.HentCoinStatusByDate(dtpFraDato.Value, dtpTilDato.Value, ComboBoxFraTid.Text, ComboBoxTilTid.Text))
+    End Sub
+
+    ''' <summary>
+    ''' MobilePay and Swipp have no issuer section. The row list is cleared inside
+    ''' InsertIntoALRowsToListView.
+    ''' </summary>
+    Private Sub VisMobilBetalinger(ByVal newTrList As SortedList(Of Long, Util.Data.DeviceIDAndAmount))
         Dim al As New ArrayList
         Dim cols As New ArrayList
-        Dim newTrList As SortedList(Of Long, Util.Data.DeviceIDAndAmount)
         Cursor = Cursors.WaitCursor
         LabelCount.Text = "0"
 
-        newTrList = Util.DataLayer.MobilPayment.HentCoinStatusByDate(dtpFraDato.Value, dtpTilDato.Value, ComboBoxFraTid.Text, ComboBoxTilTid.Text)
         If newTrList.Count = 0 Then
             cols.Add(New MyListView.ColumnStruct("Information", -2, HorizontalAlignment.Left))
         Else
@@ -239,9 +246,6 @@ Public Class UserControlTransAction
 
         LabelCount.Text = ListViewTransAction.Items.Count.ToString
         Cursor = Cursors.Default
-
-    End Sub
-    Private Sub HentOgVisData_Swipp()
 
     End Sub
 

@@ -152,8 +152,17 @@ Public Class FormFastAutoUdcheck
     End Function
 
     Private Sub SetDayOfWeek(pDayOfWeek As String)
-        ComboBoxDayOfWeek.SelectedValue = pDayOfWeek
+        ComboBoxDayOfWeek.SelectedItem = ComboBoxDayOfWeek.Items.Cast(Of Object).FirstOrDefault(Function(i) DagSql(i) = pDayOfWeek)
     End Sub
+
+    ''' <summary>
+    ''' The stored day of a combo item, its DagData's sql or the plain "Holiday"; the combo is
+    ''' filled through Items, so it has no SelectedValue.
+    ''' </summary>
+    Private Shared Function DagSql(ByVal pItem As Object) As String
+        Dim lDag As DagData = TryCast(pItem, DagData)
+        Return If(lDag Is Nothing, pItem.ToString, lDag.sql)
+    End Function
 
     Private Sub ClearDetails()
         ComboBoxDayOfWeek.SelectedIndex = -1
@@ -201,11 +210,11 @@ Public Class FormFastAutoUdcheck
             ' Group and day together pick the entry: if one exists only its time is changed,
             ' otherwise a new entry is created.
             lSelectString &= " AND " & FastAutoUdcheck.Variable.DayOfWeek.ToString & " = '" & _
-                ComboBoxDayOfWeek.SelectedValue.ToString & "'"
+                DagSql(ComboBoxDayOfWeek.SelectedItem) & "'"
             alFastAutoUdcheck = FastAutoUdcheck.HentAlle(lSelectString)
 
             If alFastAutoUdcheck.Count = 0 Then
-                lFastAutoUdcheck = New FastAutoUdcheck(mGroup_ID, ComboBoxDayOfWeek.SelectedValue.ToString, TextBoxTid.Text)
+                lFastAutoUdcheck = New FastAutoUdcheck(mGroup_ID, DagSql(ComboBoxDayOfWeek.SelectedItem), TextBoxTid.Text)
             Else
                 lFastAutoUdcheck = alFastAutoUdcheck.Item(0)
                 lFastAutoUdcheck.Tid = TextBoxTid.Text

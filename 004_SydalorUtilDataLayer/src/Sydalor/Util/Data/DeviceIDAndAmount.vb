@@ -39,6 +39,14 @@ Public Class DeviceIDAndAmount
         End Get
     End Property
 
+    ''' <summary>Fuel-card (debit) sums in whole kroner, as the screens show them.</summary>
+    Friend Shared ReadOnly Property DebitAmount() As String
+        Get
+            If MasterType() = MasterTypeE.PSAM Then Return "SUM(Amount100) / 100"
+            Return "SUM(CAST(Amount AS int))"
+        End Get
+    End Property
+
     Public Shared ReadOnly Property SelectKreditCard() As String
         Get
             Return "SELECT DeviceID, " & CardAmount & ", COUNT(*), SUM(Gebyr100) FROM TransActionTable "
@@ -47,7 +55,7 @@ Public Class DeviceIDAndAmount
 
     Public Shared ReadOnly Property SelectDebitCard() As String
         Get
-            Return "SELECT DeviceID, " & CardAmount & ", COUNT(*), SUM(Gebyr100) FROM NoneTransActionTable "
+            Return "SELECT DeviceID, " & DebitAmount & ", COUNT(*), SUM(Gebyr100) FROM NoneTransActionTable "
         End Get
     End Property
 
@@ -90,7 +98,7 @@ Public Class CardFirmAndAmount
 
     Public Shared ReadOnly Property SelectDebitCard() As String
         Get
-            Return "SELECT CardFirm, " & DeviceIDAndAmount.CardAmount & ", COUNT(*), SUM(Gebyr100) FROM NoneTransActionTable "
+            Return "SELECT CardFirm, " & DeviceIDAndAmount.DebitAmount & ", COUNT(*), SUM(Gebyr100) FROM NoneTransActionTable "
         End Get
     End Property
 End Class
