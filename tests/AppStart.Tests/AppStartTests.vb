@@ -14,26 +14,19 @@ Public Class AppStartTests
 
     <Fact>
     Public Sub WithAPathItStartsThatProgram()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "appstart" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
+        Dim folder As String = NewFolder()
         Dim marker As String = Path.Combine(folder, "started.txt")
-        Dim script As String = Path.Combine(folder, "write.sh")
-        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo started > '" & marker & "'" & vbLf)
-        Process.Start("chmod", "+x '" & script & "'").WaitForExit()
 
-        RunAppstart(script)
+        RunAppstart(Script(Path.Combine(folder, "write.sh"), "echo started > '" & marker & "'"))
 
         Assert.True(Venter(marker))
     End Sub
 
     <Fact>
     Public Sub ADataFileGoesToTheDesktopsOpener()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "appstart" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
+        Dim folder As String = NewFolder()
         Dim marker As String = Path.Combine(folder, "opened.txt")
-        Dim opener As String = Path.Combine(folder, "xdg-open")
-        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" > '" & marker & "'" & vbLf)
-        Process.Start("chmod", "+x '" & opener & "'").WaitForExit()
+        Script(Path.Combine(folder, "xdg-open"), "echo ""$1"" > '" & marker & "'")
         Dim data As String = Path.Combine(folder, "liste med mellemrum.csv")
         File.WriteAllText(data, "A;B;" & vbLf)
         Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
@@ -47,6 +40,17 @@ Public Class AppStartTests
         Assert.True(Venter(marker))
         Assert.Equal(data, File.ReadAllText(marker).TrimEnd())
     End Sub
+
+    Private Shared Function NewFolder() As String
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "appstart" & Guid.NewGuid().ToString("N"))).FullName
+    End Function
+
+    ''' <summary>An executable shell script with the one command.</summary>
+    Private Shared Function Script(ByVal pPath As String, ByVal pCommand As String) As String
+        File.WriteAllText(pPath, "#!/bin/sh" & vbLf & pCommand & vbLf)
+        Process.Start("chmod", "+x '" & pPath & "'").WaitForExit()
+        Return pPath
+    End Function
 
     Private Shared Function Venter(ByVal pFile As String) As Boolean
         Dim waited As Integer = 0

@@ -1,9 +1,8 @@
 Imports System.IO
 Imports LandeVik.UserControls
-Imports Sydalor.Util.DataLayer
 Imports Xunit
 
-''' <summary>Files the user chooses or the program writes: list export, invoice, the map's pictures.</summary>
+''' <summary>Files the program writes and hands on: the list export.</summary>
 Public Class FilTests
 
     <Fact>
@@ -34,32 +33,6 @@ Public Class FilTests
                  Assert.Equal(4, linjer.Length)
                  Assert.StartsWith("Automat;230V;", linjer(0))
                  Assert.StartsWith("Automat 1;OK;", linjer(1))
-             End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub EtValgtIkonKopieresOgVisesPaaKortet()
-        OnUi(Sub()
-                 Dim main As frmMain = Hovedvindue()
-                 Dim trae As usrTreeView = main.Controls.OfType(Of Panel).First(Function(p) p.Dock = DockStyle.Left).Controls.OfType(Of usrTreeView).First()
-                 trae.setSelectedNode(2)
-                 trae.mnuProperties.PerformClick()
-                 Dim side As UserControlPropertyPage = DirectCast(HoejrePanel(main), UserControlPropertyPage)
-                 Dim billede As String = Path.Combine(NyMappe(), "ikon" & Guid.NewGuid().ToString("N") & ".jpg")
-                 Using bmp As New Bitmap(16, 16)
-                     bmp.Save(billede, Imaging.ImageFormat.Jpeg)
-                 End Using
-
-                 SvarFilDialog(billede)
-                 side.ButtonChangeIconBilled.PerformClick()
-                 Assert.Equal(Path.GetFileName(billede), side.TextBoxIconPath.Text)
-                 Assert.True(File.Exists(glbPathToIcons & Path.GetFileName(billede)))
-                 side.ButtonStamdataSave.PerformClick()
-
-                 trae.setSelectedNode(1)
-                 main.ShowNavigationInRightPanel()
-                 Dim kort As UserControlNavigation = DirectCast(HoejrePanel(main), UserControlNavigation)
-                 Assert.NotNull(kort.PanelNavigation.Controls.OfType(Of NiveauImage).First(Function(n) n.TreeNode.ID = 2).Image)
              End Sub)
     End Sub
 

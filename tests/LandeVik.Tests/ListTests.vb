@@ -10,25 +10,27 @@ Public Class ListTests
 
     <Fact>
     Public Sub EnListeSorteresEfterDenKolonneDerKlikkesPaa()
-        Dim lv As New ListView
-        Dim rows As New ArrayList From {
-            New ArrayList From {"Beta", "10", "02-01-2021 08:00:00"},
-            New ArrayList From {"alfa", "9", "31-12-2020 23:00:00"},
-            New ArrayList From {"Gamma", "100,5", "01-02-2021 00:00:00"}}
-        Dim cols As New ArrayList From {New MyListView.ColumnStruct("Navn", 50, HorizontalAlignment.Left),
-            New MyListView.ColumnStruct("Beløb", 50, HorizontalAlignment.Left), New MyListView.ColumnStruct("Tid", 50, HorizontalAlignment.Left)}
-        Dim mlv As New MyListView(lv, cols, rows)
-        mlv.Display(Nothing)
-        Dim klik = Sub(c As Integer) GetType(ListView).GetMethod("OnColumnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lv, {New ColumnClickEventArgs(c)})
+        OnUi(Sub()
+             Dim lv As New ListView
+             Dim rows As New ArrayList From {
+                 New ArrayList From {"Beta", "10", "02-01-2021 08:00:00"},
+                 New ArrayList From {"alfa", "9", "31-12-2020 23:00:00"},
+                 New ArrayList From {"Gamma", "100,5", "01-02-2021 00:00:00"}}
+             Dim cols As New ArrayList From {New MyListView.ColumnStruct("Navn", 50, HorizontalAlignment.Left),
+                 New MyListView.ColumnStruct("Beløb", 50, HorizontalAlignment.Left), New MyListView.ColumnStruct("Tid", 50, HorizontalAlignment.Left)}
+             Dim mlv As New MyListView(lv, cols, rows)
+             mlv.Display(Nothing)
+             Dim klik = Sub(c As Integer) GetType(ListView).GetMethod("OnColumnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lv, {New ColumnClickEventArgs(c)})
 
-        klik(1)
-        Assert.Equal({"9", "10", "100,5"}, Kolonne(lv, 1))
-        klik(1)
-        Assert.Equal({"100,5", "10", "9"}, Kolonne(lv, 1))
-        klik(2)
-        Assert.Equal({"31-12-2020 23:00:00", "02-01-2021 08:00:00", "01-02-2021 00:00:00"}, Kolonne(lv, 2))
-        klik(0)
-        Assert.Equal({"alfa", "Beta", "Gamma"}, Kolonne(lv, 0))
+             klik(1)
+             Assert.Equal({"9", "10", "100,5"}, Kolonne(lv, 1))
+             klik(1)
+             Assert.Equal({"100,5", "10", "9"}, Kolonne(lv, 1))
+             klik(2)
+             Assert.Equal({"31-12-2020 23:00:00", "02-01-2021 08:00:00", "01-02-2021 00:00:00"}, Kolonne(lv, 2))
+             klik(0)
+             Assert.Equal({"alfa", "Beta", "Gamma"}, Kolonne(lv, 0))
+             End Sub)
     End Sub
 
     <Fact>

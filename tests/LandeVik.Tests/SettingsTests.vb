@@ -5,18 +5,20 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub KolonnebredderGemmesOgLaesesAfEnNyIniFil()
-        LogIn()
-        Dim lv As New ListView
-        lv.Columns.Add("Automat", 120)
-        lv.Columns.Add("ID", 80)
-        SaveColumnWidth("UCTEST", lv)
+        OnUi(Sub()
+             LogIn()
+             Dim lv As New ListView
+             lv.Columns.Add("Automat", 120)
+             lv.Columns.Add("ID", 80)
+             SaveColumnWidth("UCTEST", lv)
 
-        Assert.Equal(120, GetColumnWidth("UCTEST", "Automat"))
-        Assert.Equal(0, GetColumnWidth("UCTEST", "ID"))
-        Assert.Equal(-1, GetColumnWidth("UCTEST", "Findes ikke"))
-        Dim gemt As New IniFile.IniFile("listview.ini", False, True)
-        Assert.Equal("120", gemt.GetValueBySectionAndKey("LANDEVIK_KUNDE_admin_UCTEST", "Automat"))
-        Assert.Equal("", gemt.GetValueBySectionAndKey("LANDEVIK_KUNDE_admin_UCTEST", "Findes ikke"))
+             Assert.Equal(120, GetColumnWidth("UCTEST", "Automat"))
+             Assert.Equal(0, GetColumnWidth("UCTEST", "ID"))
+             Assert.Equal(-1, GetColumnWidth("UCTEST", "Findes ikke"))
+             Dim gemt As New IniFile.IniFile("listview.ini", False, True)
+             Assert.Equal("120", gemt.GetValueBySectionAndKey("LANDEVIK_KUNDE_admin_UCTEST", "Automat"))
+             Assert.Equal("", gemt.GetValueBySectionAndKey("LANDEVIK_KUNDE_admin_UCTEST", "Findes ikke"))
+             End Sub)
     End Sub
 
     <Fact>

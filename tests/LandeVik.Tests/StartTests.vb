@@ -61,7 +61,7 @@ Public Class StartTests
     Public Sub KortetViserDenValgteMappesAutomater()
         OnUi(Sub()
             Dim main As frmMain = Hovedvindue()
-            Dim tree As usrTreeView = main.Controls.OfType(Of Panel).First(Function(p) p.Dock = DockStyle.Left).Controls.OfType(Of usrTreeView).First()
+            Dim tree As usrTreeView = Trae(main)
             Assert.True(tree.oTv.Enabled)
             tree.setSelectedNode(1)
             main.ShowNavigationInRightPanel()
@@ -99,29 +99,55 @@ Public Class StartTests
              End Sub)
     End Sub
 
+    Private Shared Function Trae(ByVal pMain As frmMain) As usrTreeView
+        Return pMain.Controls.OfType(Of Panel).First(Function(p) p.Dock = DockStyle.Left).Controls.OfType(Of usrTreeView).First()
+    End Function
+
+    ''' <summary>"Egenskaber" of a node, chosen in the tree's menu, with a new picture file the user then picks.</summary>
+    Private Shared Function Egenskaber(ByVal pMain As frmMain, ByVal pID As Long, ByVal pBillede As String) As UserControlPropertyPage
+        Using bmp As New Bitmap(40, 30)
+            bmp.Save(pBillede, If(pBillede.EndsWith(".png"), Imaging.ImageFormat.Png, Imaging.ImageFormat.Jpeg))
+        End Using
+        SvarFilDialog(pBillede)
+        Trae(pMain).setSelectedNode(pID)
+        Trae(pMain).mnuProperties.PerformClick()
+        Return DirectCast(HoejrePanel(pMain), UserControlPropertyPage)
+    End Function
+
+    ''' <summary>The map of the top node, shown again.</summary>
+    Private Shared Function Kort(ByVal pMain As frmMain) As UserControlNavigation
+        Trae(pMain).setSelectedNode(2)
+        Trae(pMain).setSelectedNode(1)
+        pMain.ShowNavigationInRightPanel()
+        Return DirectCast(HoejrePanel(pMain), UserControlNavigation)
+    End Function
+
     <Fact>
     Public Sub BaggrundsbilledetGemmesINodenOgVisesPaaKortet()
         OnUi(Sub()
                  Dim main As frmMain = Hovedvindue()
-                 Dim trae As usrTreeView = main.Controls.OfType(Of Panel).First(Function(p) p.Dock = DockStyle.Left).Controls.OfType(Of usrTreeView).First()
-                 trae.setSelectedNode(1)
-                 trae.mnuProperties.PerformClick()
-                 Dim side As UserControlPropertyPage = DirectCast(HoejrePanel(main), UserControlPropertyPage)
-                 Dim billede As String = Path.Combine(NyMappe(), "plan.png")
-                 Using bmp As New Bitmap(40, 30)
-                     bmp.Save(billede, Imaging.ImageFormat.Png)
-                 End Using
+                 Dim side As UserControlPropertyPage = Egenskaber(main, 1, Path.Combine(NyMappe(), "plan.png"))
 
-                 SvarFilDialog(billede)
                  side.ButtonImagePath.PerformClick()
                  Assert.Equal("plan.png", side.TextBoxImagePath.Text)
                  side.ButtonStamdataSave.PerformClick()
                  Assert.Equal("plan.png", Koer("SELECT ImagePath FROM TreeViewItems WHERE ID = 1"))
+                 Assert.Equal(New Size(40, 30), Kort(main).PanelNavigation.BackgroundImage.Size)
+             End Sub)
+    End Sub
 
-                 trae.setSelectedNode(2)
-                 trae.setSelectedNode(1)
-                 main.ShowNavigationInRightPanel()
-                 Assert.Equal(New Size(40, 30), DirectCast(HoejrePanel(main), UserControlNavigation).PanelNavigation.BackgroundImage.Size)
+    <Fact>
+    Public Sub EtValgtIkonKopieresOgVisesPaaKortet()
+        OnUi(Sub()
+                 Dim main As frmMain = Hovedvindue()
+                 Dim billede As String = Path.Combine(NyMappe(), "ikon" & Guid.NewGuid().ToString("N") & ".jpg")
+                 Dim side As UserControlPropertyPage = Egenskaber(main, 2, billede)
+
+                 side.ButtonChangeIconBilled.PerformClick()
+                 Assert.Equal(Path.GetFileName(billede), side.TextBoxIconPath.Text)
+                 Assert.True(File.Exists(glbPathToIcons & Path.GetFileName(billede)))
+                 side.ButtonStamdataSave.PerformClick()
+                 Assert.NotNull(Kort(main).PanelNavigation.Controls.OfType(Of NiveauImage).First(Function(n) n.TreeNode.ID = 2).Image)
              End Sub)
     End Sub
 
