@@ -137,15 +137,24 @@ Module Program
     Public Sub OnUi(ByVal pArbejde As Action)
         If mUi Is Nothing Then
             Dim klar As New Threading.ManualResetEvent(False)
+            Dim fejlet As Exception = Nothing
             Dim ui As New Threading.Thread(Sub()
-                                               mUi = New Control
-                                               mUi.CreateControl()
-                                               klar.Set()
-                                               Application.Run()
+                                               Try
+                                                   Dim lUi As New Control
+                                                   lUi.CreateControl()
+                                                   mUi = lUi
+                                               Catch ex As Exception
+                                                   fejlet = ex
+                                               Finally
+                                                   klar.Set()
+                                               End Try
+                                               If fejlet Is Nothing Then Application.Run()
                                            End Sub) With {.IsBackground = True}
             ui.SetApartmentState(Threading.ApartmentState.STA)
             ui.Start()
             klar.WaitOne()
+            ' No display: the test fails instead of waiting for a window thread that never runs.
+            If fejlet IsNot Nothing Then Throw fejlet
         End If
         Dim fejl As Exception = Nothing
         mUi.Invoke(Sub()

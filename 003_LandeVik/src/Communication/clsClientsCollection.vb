@@ -202,8 +202,12 @@ Public Class ClientPacket
 
         End Property
 
+        ' The thread that started the timer runs it; a reply stops it from the socket's thread.
+        Private mUi As Threading.SynchronizationContext
+
         Public Sub StartTimer()
 
+            mUi = Threading.SynchronizationContext.Current
             mMaskineTimer.Interval = 1000
             mMaskineTimer.Enabled = True
 
@@ -211,7 +215,11 @@ Public Class ClientPacket
 
         Public Sub StopTimer()
 
-            mMaskineTimer.Enabled = False
+            If mUi Is Nothing OrElse Threading.SynchronizationContext.Current IsNot Nothing Then
+                mMaskineTimer.Enabled = False
+            Else
+                mUi.Post(Sub(o) mMaskineTimer.Enabled = False, Nothing)
+            End If
 
         End Sub
 
