@@ -33,9 +33,14 @@ Module Program
         End Using
     End Function
 
+    Private mFilSvar As Timer
+
     ''' <summary>Answers the next file dialog with a path, as a user types it and presses Open or Save.</summary>
     Public Sub SvarFilDialog(ByVal pSti As String)
+        ' A dialog a failed test left unanswered does not take the next test's answer.
+        If mFilSvar IsNot Nothing Then mFilSvar.Dispose()
         Dim svar As New Timer With {.Interval = 200}
+        mFilSvar = svar
         AddHandler svar.Tick, Sub()
                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                       Dim navn = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)

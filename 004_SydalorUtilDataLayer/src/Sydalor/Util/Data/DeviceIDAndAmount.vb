@@ -42,8 +42,8 @@ Public Class DeviceIDAndAmount
     ''' <summary>Fuel-card (debit) sums in whole kroner, as the screens show them.</summary>
     Friend Shared ReadOnly Property DebitAmount() As String
         Get
-            If MasterType() = MasterTypeE.PSAM Then Return "SUM(Amount100) / 100"
-            Return "SUM(CAST(Amount AS int))"
+            If MasterType() = MasterTypeE.PSAM Then Return CardAmount & " / 100"
+            Return CardAmount
         End Get
     End Property
 
