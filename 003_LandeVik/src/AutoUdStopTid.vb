@@ -96,9 +96,10 @@ Public Class AutoUdStopTid
 
     Protected Shared Function DagNr(ByVal d As String) As Integer
         For i As Integer = 0 To 6
-            ' The first lower-cased shortest da-DK day name that d starts with wins. d must
+            ' The first da-DK day name whose first two letters d starts with wins (Mono's
+            ' ShortestDayNames are one letter, "T" for both tirsdag and torsdag). d must
             ' already be lower case; ValidDag passes it unchanged.
-            If d.StartsWith(c.DateTimeFormat.ShortestDayNames(i).ToLower) Then
+            If d.StartsWith(c.DateTimeFormat.DayNames(i).Substring(0, 2).ToLower) Then
                 Return i
             End If
         Next

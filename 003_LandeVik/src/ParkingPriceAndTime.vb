@@ -234,7 +234,7 @@ Public Class ParkingPriceAndTime
             For Each p As Price In pListe.list
                 ' The first matching rule wins: weekday rules on ordinary days, holiday rules on
                 ' holidays.
-                If (p.DayOfWeek = pStartDate.DayOfWeek And isHoliDay = False) Or (p.isHoliDay = True And isHoliDay = True) Then
+                If (p.DayOfWeek = pStartDate.DayOfWeek And p.isHoliDay = False And isHoliDay = False) Or (p.isHoliDay = True And isHoliDay = True) Then
                     ' A rule with FromHour at or after ToHour charges nothing that day but still
                     ' marks the result defined.
                     If p.FromHour >= p.ToHour Then

@@ -315,9 +315,8 @@ Public Class PrintKvittering
         Dim RS As SqlClient.SqlDataReader = Nothing
         Try
             RS = comm.ExecuteReader()
-            ' The column must read as Int64, and the number is stored as is without any comma
-            ' formatting.
-            If RS.Read Then _fee = CStr(RS.GetInt64(0))
+            ' The column must read as Int64 (øre); it is shown in kroner as the other amounts.
+            If RS.Read Then _fee = valStr(CInt(RS.GetInt64(0)))
             RS.Close()
         Catch ex As Exception
 

@@ -412,10 +412,26 @@ Public Module [global]
             Dim lRaekke As DataGridViewRow = pGitter.Rows(pGitter.Rows.Add())
             lRaekke.Tag = lItem
             For Each lKolonne As DataGridViewColumn In pGitter.Columns
-                lRaekke.Cells(lKolonne.Index).Value = CallByName(lItem, lKolonne.DataPropertyName, CallType.Get)
+                ' Mono's combo cell with a value member shows the raw value: it gets the shown text.
+                lRaekke.Cells(lKolonne.Index).Value = ComboOpslag(lKolonne, CallByName(lItem, lKolonne.DataPropertyName, CallType.Get), True)
             Next
         Next
     End Sub
+
+    ''' <summary>
+    ''' For a combo column with a data source: the shown text of a value (pVis), or the value of a
+    ''' shown text; anything else is returned as it is.
+    ''' </summary>
+    Private Function ComboOpslag(ByVal pKolonne As DataGridViewColumn, ByVal pVaerdi As Object, ByVal pVis As Boolean) As Object
+        Dim lValg As DataGridViewComboBoxColumn = TryCast(pKolonne, DataGridViewComboBoxColumn)
+        If pVaerdi Is Nothing OrElse lValg Is Nothing OrElse lValg.DataSource Is Nothing Then Return pVaerdi
+        For Each lMulig As Object In DirectCast(lValg.DataSource, IList)
+            If pVaerdi.Equals(CallByName(lMulig, If(pVis, lValg.ValueMember, lValg.DisplayMember), CallType.Get)) Then
+                Return CallByName(lMulig, If(pVis, lValg.DisplayMember, lValg.ValueMember), CallType.Get)
+            End If
+        Next
+        Return pVaerdi
+    End Function
 
     ''' <summary>Fills the list from the grid's rows, in their order; a typed row gets a new item.</summary>
     Public Sub LaesFraGitter(ByVal pGitter As DataGridView, ByVal pListe As IList, ByVal pNyt As Func(Of Object))
@@ -428,12 +444,7 @@ Public Module [global]
                 Dim lVaerdi As Object = lRaekke.Cells(lKolonne.Index).Value
                 If lVaerdi Is Nothing Then Continue For
                 ' Mono leaves the shown text of a combo with a value member in the cell.
-                Dim lValg As DataGridViewComboBoxColumn = TryCast(lKolonne, DataGridViewComboBoxColumn)
-                If lValg IsNot Nothing AndAlso lValg.DataSource IsNot Nothing Then
-                    For Each lMulig As Object In DirectCast(lValg.DataSource, IList)
-                        If lVaerdi.Equals(CallByName(lMulig, lValg.DisplayMember, CallType.Get)) Then lVaerdi = CallByName(lMulig, lValg.ValueMember, CallType.Get)
-                    Next
-                End If
+                lVaerdi = ComboOpslag(lKolonne, lVaerdi, False)
                 CallByName(lRaekke.Tag, lKolonne.DataPropertyName, CallType.Let, lVaerdi)
             Next
             pListe.Add(lRaekke.Tag)

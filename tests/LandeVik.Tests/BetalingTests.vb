@@ -9,19 +9,20 @@ Public Class BetalingTests
     Public Sub EnUdcheckningMedIndtastetTidFaarTakstensPris()
         OnUi(Sub()
                  Dim main As frmMain = Hovedvindue()
-                 Dim igaar As Date = Today.AddDays(-1)
-                 Dim ind As String = igaar.ToString("dd-MM-yyyy") & " 08:00:00"
+                 ' In on an ordinary Sunday, which has no rule of its own; the holiday rule is not its.
+                 Dim soendag As Date = Today.AddDays(-7 - Today.DayOfWeek)
+                 Dim ind As String = soendag.ToString("dd-MM-yyyy") & " 22:00:00"
                  Koer("DELETE FROM Price WHERE GroupID = 1")
                  Koer("DELETE FROM Pris WHERE Group_ID = 1")
-                 Koer("INSERT INTO Price (GroupID, DayOfWeek, FromHour, ToHour, Price) VALUES (1, N'" & igaar.DayOfWeek.ToString & "', 0, 23, 12)")
+                 Koer("INSERT INTO Price (GroupID, DayOfWeek, FromHour, ToHour, Price) VALUES (1, N'Holiday', 0, 23, 40), (1, N'Monday', 0, 23, 12)")
                  Koer("INSERT INTO Pris (Group_ID, Pris, Tid) VALUES (1, 12, 60)")
                  Koer("INSERT INTO Incheck (DeviceID, CardNbr, TransactionTimeStampDT, TransactionTimeStamp, RunningNbr, regnumber) " &
                       "VALUES (2, N'4571000000006160', CONVERT(DATETIME, '" & ind & "', 105), N'" & ind & "', N'6160', N'CD67890')")
                  main.ShowCheckOut(2, "6160", "CD67890", "1", ind, Nothing)
                  Dim udcheck As UserControlCheckud = DirectCast(HoejrePanel(main), UserControlCheckud)
 
-                 udcheck.TextBoxDato.Text = igaar.ToString("yyMMdd")
-                 udcheck.TextBoxTid.Text = "1000"
+                 udcheck.TextBoxDato.Text = soendag.AddDays(1).ToString("yyMMdd")
+                 udcheck.TextBoxTid.Text = "0200"
                  udcheck.ButtonTidOK.PerformClick()
 
                  Assert.Equal("24", udcheck.lbPris.Text)
@@ -53,6 +54,25 @@ Public Class BetalingTests
                  Dim kvittering As String = File.ReadAllText(Path.Combine(Environ("TEMP"), "print.html"))
                  Assert.Contains("EF12345", kvittering)
                  Assert.Contains("45,00 DKK", kvittering)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BagudbetalingensKvitteringViserGebyretIKroner()
+        OnUi(Sub()
+                 Dim main As frmMain = Hovedvindue()
+                 Dim ud As String = Today.ToString("dd-MM-yyyy") & " 00:30:00"
+                 Koer("INSERT INTO PostPayment (DeviceID, RunningNbr, TransactionTimeStampIncheckDT, TransactionTimeStampOutcheckDT, Status, CardNbr, Amount100) " &
+                      "VALUES (1, N'4712', CONVERT(DATETIME, '" & Today.ToString("dd-MM-yyyy") & " 00:10:00', 105), CONVERT(DATETIME, '" & ud & "', 105), N'BETALT', N'4571000000004712', 4500)")
+                 Koer("INSERT INTO TransActionTable (DeviceID, CardNbr, TransactionTimeStampDT, Amount100, Gebyr100, RunningNbr) " &
+                      "VALUES (1, N'4571000000004712', CONVERT(DATETIME, '" & ud & "', 105), 4500, 150, N'4712')")
+                 Dim skaerm As New UserControlPostPayment(main)
+                 main.ShowInRightPanel(skaerm)
+                 skaerm.ButtonOK.PerformClick()
+                 skaerm.lwPostPayment.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "4712").Selected = True
+
+                 skaerm.mPrintKvit.PerformClick()
+                 Assert.Contains("1,50 DKK", File.ReadAllText(Path.Combine(Environ("TEMP"), "print.html")))
              End Sub)
     End Sub
 

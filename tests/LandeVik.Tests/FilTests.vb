@@ -31,7 +31,7 @@ Public Class FilTests
                  Assert.Equal(csv, File.ReadAllText(aabnet).Trim())
                  Dim linjer As String() = File.ReadAllLines(csv)
                  Assert.Equal(4, linjer.Length)
-                 Assert.StartsWith("Automat;230V;", linjer(0))
+                 Assert.StartsWith("Automat;230V;Dør;", linjer(0))
                  Assert.StartsWith("Automat 1;OK;", linjer(1))
              End Sub)
     End Sub

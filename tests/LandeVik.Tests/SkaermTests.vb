@@ -33,6 +33,7 @@ Public Class SkaermTests
                  skaerm.ButtonCollectState.PerformClick()
                  Assert.Equal(3, skaerm.dgvSkilte.Rows.Count)
                  Assert.Equal(18, skaerm.dgvSkilte.Rows(0).Cells(2).Value)
+                 Assert.Equal("mandag", skaerm.dgvSkilte.Rows(0).Cells(0).FormattedValue)
 
                  Dim ny As Integer = skaerm.dgvSkilte.NewRowIndex
                  Skriv(skaerm.dgvSkilte, ny, 0, "onsdag")
@@ -43,6 +44,7 @@ Public Class SkaermTests
                  SvarOK(Sub() skaerm.btnOptaget.PerformClick())
 
                  Assert.Equal(3, Koer("SELECT COUNT(*) FROM SkiltePeriode WHERE Device = 1"))
+                 Assert.Equal(1, Koer("SELECT COUNT(*) FROM SkiltePeriode WHERE Device = 1 AND dayofWeek = 1 AND niveau = 20"))
                  Assert.Equal(1, Koer("SELECT COUNT(*) FROM SkiltePeriode WHERE Device = 1 AND dayofWeek = 3 AND start = 8 AND slut = 16 AND niveau = 30"))
              End Sub)
     End Sub
@@ -53,23 +55,25 @@ Public Class SkaermTests
                  Dim main As frmMain = Hovedvindue()
                  Dim naesteAar As String = Today.AddYears(1).ToString("dd-MM-yyyy")
                  Koer("DELETE FROM automatiskUdcheckStop")
-                 Koer("INSERT INTO automatiskUdcheckStop (dato, ugedag, fra, til) VALUES (NULL, N'mandag', 1, 5), (CONVERT(date, '" & naesteAar & "', 105), NULL, 0, 6)")
+                 Koer("INSERT INTO automatiskUdcheckStop (dato, ugedag, fra, til) VALUES (NULL, N'torsdag', 1, 5), (CONVERT(date, '" & naesteAar & "', 105), NULL, 0, 6)")
                  Dim skaerm As New UserControlAutoUdchkStop(main)
                  main.ShowInRightPanel(skaerm)
 
                  skaerm.btnLoad.PerformClick()
-                 Assert.Equal("mandag", skaerm.dgvAutoChkUge.Rows(0).Cells(0).Value)
+                 Assert.Equal("torsdag", skaerm.dgvAutoChkUge.Rows(0).Cells(0).Value)
                  Assert.Equal(naesteAar, skaerm.dgvAutoChkDato.Rows(0).Cells(0).Value)
 
                  Skriv(skaerm.dgvAutoChkUge, 0, 2, "07")
                  skaerm.dgvAutoChkDato.Rows.RemoveAt(0)
                  Dim ny As Integer = skaerm.dgvAutoChkDato.NewRowIndex
+                 Skriv(skaerm.dgvAutoChkDato, ny, 0, "32-13-" & (Today.Year + 1))
+                 Assert.Equal("Indtast en dato", skaerm.dgvAutoChkDato.Rows(ny).ErrorText)
                  Skriv(skaerm.dgvAutoChkDato, ny, 0, "24-12-" & (Today.Year + 1))
                  Skriv(skaerm.dgvAutoChkDato, ny, 1, "00")
                  Skriv(skaerm.dgvAutoChkDato, ny, 2, "24")
                  skaerm.btnGem.PerformClick()
 
-                 Assert.Equal(1, Koer("SELECT COUNT(*) FROM automatiskUdcheckStop WHERE ugedag = N'mandag' AND til = 7"))
+                 Assert.Equal(1, Koer("SELECT COUNT(*) FROM automatiskUdcheckStop WHERE ugedag = N'torsdag' AND til = 7"))
                  Assert.Equal(0, Koer("SELECT COUNT(*) FROM automatiskUdcheckStop WHERE dato = CONVERT(date, '" & naesteAar & "', 105)"))
                  Assert.Equal(1, Koer("SELECT COUNT(*) FROM automatiskUdcheckStop WHERE dato = CONVERT(date, '24-12-" & (Today.Year + 1) & "', 105) AND til = 24"))
              End Sub)

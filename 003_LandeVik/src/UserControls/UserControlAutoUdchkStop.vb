@@ -95,8 +95,9 @@ Public Class UserControlAutoUdchkStop
         ' Cleared first so a corrected value removes the old mark.
         dgvAutoChkUge.Rows(e.RowIndex).ErrorText = ""
 
-        ' The empty new row is skipped so it cannot block leaving the grid.
-        If Not dgvAutoChkUge.Rows(e.RowIndex).IsNewRow Then
+        ' The empty new row is skipped so it cannot block leaving the grid; Mono still counts the
+        ' row being typed into as new, so a new row is checked once it holds a value.
+        If Not dgvAutoChkUge.Rows(e.RowIndex).IsNewRow OrElse CStr(e.FormattedValue) <> "" Then
 
             Dim tst As Short = -1
             ' Columns after the first hold hours and only have to parse as Int16.
@@ -121,7 +122,7 @@ Public Class UserControlAutoUdchkStop
     Private Sub dgvAutoChkDato_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dgvAutoChkDato.CellValidating
         dgvAutoChkDato.Rows(e.RowIndex).ErrorText = ""
 
-        If Not dgvAutoChkDato.Rows(e.RowIndex).IsNewRow Then
+        If Not dgvAutoChkDato.Rows(e.RowIndex).IsNewRow OrElse CStr(e.FormattedValue) <> "" Then
 
             Dim tst As Short = -1
             If e.ColumnIndex > 0 Then
