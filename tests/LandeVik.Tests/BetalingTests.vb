@@ -64,8 +64,8 @@ Public Class BetalingTests
                  Dim ud As String = Today.ToString("dd-MM-yyyy") & " 00:30:00"
                  Koer("INSERT INTO PostPayment (DeviceID, RunningNbr, TransactionTimeStampIncheckDT, TransactionTimeStampOutcheckDT, Status, CardNbr, Amount100) " &
                       "VALUES (1, N'4712', CONVERT(DATETIME, '" & Today.ToString("dd-MM-yyyy") & " 00:10:00', 105), CONVERT(DATETIME, '" & ud & "', 105), N'BETALT', N'4571000000004712', 4500)")
-                 Koer("INSERT INTO TransActionTable (DeviceID, CardNbr, TransactionTimeStampDT, Amount100, Gebyr100, RunningNbr) " &
-                      "VALUES (1, N'4571000000004712', CONVERT(DATETIME, '" & ud & "', 105), 4500, 150, N'4712')")
+                 Koer("INSERT INTO TransActionTable (CardFirm, DeviceID, CardNbr, TransactionTimeStampDT, Amount100, Gebyr100, RunningNbr) " &
+                      "VALUES (N'DANKORT', 1, N'4571000000004712', CONVERT(DATETIME, '" & ud & "', 105), 4500, 150, N'4712')")
                  Dim skaerm As New UserControlPostPayment(main)
                  main.ShowInRightPanel(skaerm)
                  skaerm.ButtonOK.PerformClick()
