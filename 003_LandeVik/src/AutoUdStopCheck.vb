@@ -56,6 +56,7 @@ Public Class AutoUdStopCheck
             End While
         Catch ex As Exception
             Err("Load " & ex.Message)
+            Throw
         Finally
             If Not (re Is Nothing) Then
                 re.Close()
@@ -89,7 +90,9 @@ Public Class AutoUdStopCheck
         Catch ex As Exception
             Err("DoCheckOut " & ex.Message)
         Finally
-            comm.Connection.Close()
+            If Not (comm.Connection Is Nothing) Then
+                comm.Connection.Close()
+            End If
         End Try
         Return ret
     End Function
