@@ -41,6 +41,7 @@ Partial Class AutomatListe
         '
         Me.lwAutomat.CheckBoxes = True
         Me.lwAutomat.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.chID, Me.ColumnHeader1})
+        Me.lwAutomat.ContextMenu = Me.cmListview
         Me.lwAutomat.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lwAutomat.FullRowSelect = True
         Me.lwAutomat.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.None
