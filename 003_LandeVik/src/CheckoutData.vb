@@ -60,10 +60,10 @@ Public Class CheckoutData
   End Property
   Public ReadOnly Property runNr() As Integer
     Get
-      ' Gives -1 without a check-in and 0 when Regnumber is not a whole number.
+      ' Gives -1 without a check-in and 0 when RunningNbr is not a whole number.
       If _inchk Is Nothing Then Return -1
       Dim r As Integer
-      Integer.TryParse(_inchk.Regnumber, r)
+      Integer.TryParse(_inchk.RunningNbr, r)
       Return r
     End Get
   End Property
