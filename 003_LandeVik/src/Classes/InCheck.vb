@@ -130,14 +130,17 @@ Public Class InCheck
         If (re Is Nothing) Then
             Return list
         End If
-        While (re.Read())
-            Dim ic = ParseInchk(re)
-            If Not (ic Is Nothing) Then
-                hasMaxTime = (ic.maxTime.Ticks > 10)
-                list.Add(ic)
-            End If
-        End While
-        re.Close()
+        Try
+            While (re.Read())
+                Dim ic = ParseInchk(re)
+                If Not (ic Is Nothing) Then
+                    hasMaxTime = (list.Count > 0 AndAlso hasMaxTime) OrElse (ic.maxTime.Ticks > 10)
+                    list.Add(ic)
+                End If
+            End While
+        Finally
+            re.Close()
+        End Try
         Return list
     End Function
 
@@ -199,13 +202,16 @@ Public Class InCheck
         If (re Is Nothing) Then
             Return list
         End If
-        While (re.Read())
-            Dim ic = ParseRegnr(re)
-            If Not (ic Is Nothing) Then
-                list.Add(ic)
-            End If
-        End While
-        re.Close()
+        Try
+            While (re.Read())
+                Dim ic = ParseRegnr(re)
+                If Not (ic Is Nothing) Then
+                    list.Add(ic)
+                End If
+            End While
+        Finally
+            re.Close()
+        End Try
         Return list
     End Function
 
