@@ -27,7 +27,8 @@ Public Class InCheckData
         If start Then
             v = v + "00:00:00" + Microsoft.VisualBasic.ChrW(39) + ",105)"
         Else
-            v = v + "23:59:59" + Microsoft.VisualBasic.ChrW(39) + ",105)"
+            v = "convert(datetime,'" + d.AddDays(1).ToString("dd-MM-yyyy") + " " _
+                + "00:00:00" + Microsoft.VisualBasic.ChrW(39) + ",105)"
         End If
         Return v
     End Function
@@ -38,9 +39,9 @@ Public Class InCheckData
             + "FROM  Incheck INNER JOIN " _
             + "InCheckData ON Incheck.CardNbr = InCheckData.cardNr AND Incheck.TransactionTimeStampDT = InCheckData.InCheckTime AND " _
             + "Incheck.RunningNbr = InCheckData.runningNbr " _
-                  + "WHERE (InCheckData.outDevice IS NOT NULL) and InCheckData.InCheckTime between " _
+                  + "WHERE (InCheckData.outDevice IS NOT NULL) and InCheckData.InCheckTime >= " _
                   + DateConv(fDt, True) _
-                  + " and " _
+                  + " and InCheckData.InCheckTime < " _
                   + DateConv(tDt, False) _
             + " union " _
             + "SELECT InCheckData.ID, InCheckData.GroupID, Incheck.CardNbr, InCheckData.runningNbr, InCheckData.InCheckTime, " _
@@ -49,9 +50,9 @@ Public Class InCheckData
             + "InCheckData ON Incheck.CardCrypt + N" + Microsoft.VisualBasic.ChrW(39) _
             + ",'+Incheck.CardNbr = InCheckData.cardNr AND Incheck.TransactionTimeStampDT = InCheckData.InCheckTime AND " _
             + "Incheck.RunningNbr = InCheckData.runningNbr " _
-                  + "WHERE (InCheckData.outDevice IS NOT NULL) and InCheckData.InCheckTime between " _
+                  + "WHERE (InCheckData.outDevice IS NOT NULL) and InCheckData.InCheckTime >= " _
                   + DateConv(fDt, True) _
-                  + " and " _
+                  + " and InCheckData.InCheckTime < " _
                   + DateConv(tDt, False) _
             + ") tBt"
     End Function
