@@ -130,6 +130,7 @@ Public Class MobilData
         data.rabatType = re.GetString(11)
       End If
     Catch ex As Exception
+      data = Nothing
     End Try
 
     Return data
