@@ -77,11 +77,12 @@ Public Class SP_Historik
   Friend Function MinDate() As Date
     Dim lyCon As SqlConnection
     Dim lyCmd As SqlCommand
-    Dim lyReader As SqlDataReader
+    Dim lyReader As SqlDataReader = Nothing
     Dim ldMinDate As Date
     lyCon = New SqlConnection(mConnectionString)
     lyCmd = New SqlCommand("SELECT TOP 1 [Datetime] FROM [Master_INCOMMING] order by ID", lyCon)
     lyCon.Open()
+    Try
     lyReader = lyCmd.ExecuteReader()
     If lyReader Is Nothing Then
       ldMinDate = DateTime.Now
@@ -95,9 +96,11 @@ Public Class SP_Historik
       ' GetString requires the column to come back as text.
       Date.TryParse(lyReader.GetString(0), ldMinDate)
     End If
-    lyReader.Close()
-    lyCon.Close()
     Return ldMinDate.Date
+    Finally
+      If lyReader IsNot Nothing Then lyReader.Close()
+      lyCon.Close()
+    End Try
   End Function
 
   ''' <summary>
