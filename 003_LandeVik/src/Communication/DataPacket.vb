@@ -160,7 +160,7 @@ Namespace Communication
 				ReDim _dataPacketInBytes(size - 1)
 				ReDim _dataInBytes(size - 11)
 
-				pack.dataPacketInBytes.CopyTo(dataPacketInBytes, 0)
+				Array.Copy(pack.dataPacketInBytes, dataPacketInBytes, size)
 				pack.dataInBytes.CopyTo(dataInBytes, 0)
 			Catch ex As Exception
 				ErrorHandler(ex.Message, "global:New pack")
@@ -255,14 +255,14 @@ Namespace Communication
 		End Function
 
 		''' <summary>
-		''' Returns 0 for fewer than 10 bytes, which Parse rejects. The Short shift makes sizes
-		''' above 32767 negative, so Parse accepts only up to 32767.
+		''' Returns 0 for fewer than 10 bytes, which Parse rejects. Sizes up to 65535 are returned
+		''' as positive values.
 		''' </summary>
 		Protected Shared Function SizeFromByte(ByVal pDataPacketFromSocketInBytes() As Byte) As Integer
 			If pDataPacketFromSocketInBytes.Length < 10 Then
 				Return 0
 			Else
-				Return (CShort(pDataPacketFromSocketInBytes(8)) << 8) Or pDataPacketFromSocketInBytes(9)
+				Return (CInt(pDataPacketFromSocketInBytes(8)) << 8) Or pDataPacketFromSocketInBytes(9)
 			End If
 		End Function
 	End Class
