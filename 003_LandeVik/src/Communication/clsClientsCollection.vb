@@ -253,10 +253,12 @@ Public Class clsClientsCollection
     Private processID_ As Short = 0
     ''' <summary>
     ''' Every read of this property advances the counter, starting at 1. Each packet therefore gets
-    ''' its own id, including packets built but never sent.
+    ''' its own id until the counter wraps back to 1 after Short.MaxValue, including packets built
+    ''' but never sent.
     ''' </summary>
     Private ReadOnly Property processID() As Short
         Get
+            If processID_ = Short.MaxValue Then processID_ = 0
             processID_ += 1
             Return processID_
         End Get
@@ -362,6 +364,9 @@ Public Class clsClientsCollection
             End Try
 
             Cursor.Current = Cursors.Default
+
+            ' Bytes left from an earlier connection are dropped so framing starts fresh.
+            bQueue = New ByteQueue
 
             ' The read loop is started before the connect packet is sent.
             mClient.GetStream.BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, Nothing)
@@ -640,7 +645,7 @@ Public Class clsClientsCollection
                 If bytesRead < 1 Then Exit Sub
 
 
-                Dim indata As String = System.Text.Encoding.ASCII.GetString(readBuffer, 0, bytesRead - 2)
+                Dim indata As String = System.Text.Encoding.ASCII.GetString(readBuffer, 0, Math.Max(bytesRead - 2, 0))
                 ' The bytes are copied because the next BeginRead reuses readBuffer.
                 Dim bData(bytesRead - 1) As Byte
                 Array.Copy(readBuffer, 0, bData, 0, bytesRead)
@@ -670,6 +675,7 @@ Public Class clsClientsCollection
             Catch ex As Exception
 
                 Console.WriteLine(ex.Message)
+                SetIsConnected(False, "DoRead")
             End Try
         End If
 
