@@ -206,7 +206,7 @@ Namespace Communication
 						Me.comStatusInt.AddToStatus("Kommando sendt til " & name)
 					Case Commands.DISK_STATUS
 						System.Console.WriteLine(Commands.DISK_STATUS.ToString)
-					Case Commands.STATUS_HARDWARE_IO, Commands.MP104_GET_FILE
+					Case Commands.STATUS_HARDWARE_IO, Commands.MP104_GET_FILE, Commands.MP104_REQUEST_CLIENT_STATUS
 					Case Else
 						MsgBox("Recieved an unhandled command : " & p.command.ToString)
 				End Select
