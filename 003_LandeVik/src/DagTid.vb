@@ -165,7 +165,7 @@ Public Class DagTidList
     Do While l.Count > 0
       i = l.Pop
       Console.WriteLine("RemoveInvalidItem remove [" + i.ToString + "]=" + Me(i).Dump)
-      Me.RemoveAt(i) : OnListChanged(New ListChangedEventArgs(ListChangedType.ItemDeleted, i))
+      Me.RemoveAt(i)
     Loop
   End Sub
   ''' <summary>
