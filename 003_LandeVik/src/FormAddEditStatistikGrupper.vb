@@ -79,7 +79,7 @@ Public Class FormAddEditStatistikGrupper
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         If ValidateFields() Then
-            If mMode = Mode.Add Then
+            If mMode = Mode.Add OrElse statistikGruppe Is Nothing Then
                 statistikGruppe = New Sydalor.Util.DataLayer.StatistikGruppe(TextBoxNavn.Text, TextBoxPZone.Text, Now(), Now())
             Else
                 With statistikGruppe
