@@ -86,6 +86,11 @@ Public Class FormIndstillingerFaktura
     ''' </summary>
     Public Function ValidateFieldsOK() As Boolean
 
+        If ComboBoxSelskab.Text = "" Then
+            MessageBox.Show(Me, "Selskab skal udfyldes", "Fejl", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            ComboBoxSelskab.Focus()
+            Return False
+        End If
         If TextBoxFakturaAdresse.Text = "" Then
             MessageBox.Show(Me, "Adresse skal udfyldes", "Fejl", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             TextBoxFakturaAdresse.Focus()
