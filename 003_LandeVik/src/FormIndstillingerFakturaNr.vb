@@ -28,10 +28,9 @@ Public Class FormIndstillingerFakturaNr
   Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
     Dim lFakturaNr As Long
 
-    ' Empty or non-numeric input does nothing: no message and no save.
+    ' Empty input, or input that is not a whole number within range, does nothing: no message and no save.
     If TextBoxFakturaNr.Text <> "" Then
-      If IsNumeric(TextBoxFakturaNr.Text) Then
-        lFakturaNr = TextBoxFakturaNr.Text
+      If Long.TryParse(TextBoxFakturaNr.Text, lFakturaNr) Then
         If mFakturaNr Is Nothing Then
           ' Creation and update times both start as the current time.
           mFakturaNr = New FakturaNr(lFakturaNr, Now, Now)
