@@ -564,7 +564,7 @@ Partial Class FormKvittering
         '
         'cbRegnr
         '
-        Me.cbRegnr.Location = New System.Drawing.Point(10, 135)
+        Me.cbRegnr.Location = New System.Drawing.Point(10, 150)
         Me.cbRegnr.Name = "cbRegnr"
         Me.cbRegnr.Size = New System.Drawing.Size(20, 21)
         Me.cbRegnr.TabIndex = 43
