@@ -422,7 +422,7 @@ Public Class FormKvittering
             col.color = ColorDialog1.Color.ToArgb
         End If
     End Sub
-    Private Sub btn_Click(sender As Object, e As EventArgs) Handles btnHeader.Click
+    Private Sub btn_Click(sender As Object, e As EventArgs) Handles btnHeader.Click, btnRegnr.Click, btnFree.Click
         Call setColor(sender)
 
     End Sub
@@ -490,7 +490,8 @@ Public Class FormKvittering
 
     Private Sub btnExport_Click(sender As Object, e As EventArgs) Handles btnExport.Click
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' Exports the object held in data. getData is not called first.
+            ' Exports the form's current values, collected into data by getData.
+            data = getData()
             data.Export(SaveFileDialog1.FileName)
         End If
     End Sub
@@ -498,7 +499,11 @@ Public Class FormKvittering
     Private Sub btnLogo_Click(sender As Object, e As EventArgs) Handles btnLogo.Click
         OpenFileDialog1.Filter = "All picture files (*.BMP;*.JPG;*.GIF;*.PNG)|*.BMP;*.JPG;*.GIF;*.PNG"
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            pbLogo.Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
+            Using img As System.Drawing.Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
+                Dim old As System.Drawing.Image = pbLogo.Image
+                pbLogo.Image = New System.Drawing.Bitmap(img)
+                If old IsNot Nothing AndAlso old IsNot data.logo Then old.Dispose()
+            End Using
         End If
     End Sub
 
