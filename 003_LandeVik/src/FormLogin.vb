@@ -16,10 +16,10 @@ Public Class FormLogin
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
 
-        ' Any early exit leaves Abort as the result, which closes a modal dialog and differs from
-        ' both OK and Cancel.
-        Me.DialogResult = DialogResult.Abort
+        ' Empty fields leave the dialog open for correction. Any later early exit leaves Abort as
+        ' the result, which closes a modal dialog and differs from both OK and Cancel.
         If Not ValidateFields() Then Exit Sub
+        Me.DialogResult = DialogResult.Abort
 
         ' INIKEY must exist in the user registry; a missing value makes ToString throw.
         SetCustomerOptions(Application.UserAppDataRegistry.GetValue("INIKEY").ToString)
@@ -47,10 +47,9 @@ Public Class FormLogin
             ' database.
             Call CloseDBCustomer()
 
-            ' A user whose group is not found gets Drift rights, while an unknown group name gets
-            ' no access.
+            ' A user whose group is not found gets no access, as does an unknown group name.
             If brugerGruppe Is Nothing Then
-                glbUserPermission = UserPermission.Drift
+                glbUserPermission = UserPermission.Ingen_Adgang
             Else
                 ' Names match exactly, case included; Alarm bruger gets the same rights as
                 ' Statistik bruger.

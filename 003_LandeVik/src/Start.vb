@@ -15,14 +15,10 @@ Module Start
         If Not InitOK() Then Exit Sub
         glbSBS_KLIENT_HASHCODE = Application.UserAppDataRegistry.GetValue("SBS KLIENT HASHCODE").ToString
 
-        ' Abort means an empty field: the login is asked for again. Cancel ends the program.
-        Dim lResult As DialogResult
-        Do
-            Using lLogin As New FormLogin
-                lResult = lLogin.ShowDialog()
-            End Using
-        Loop While lResult = DialogResult.Abort
-        If lResult <> DialogResult.OK Then Exit Sub
+        ' Cancel ends the program.
+        Using lLogin As New FormLogin
+            If lLogin.ShowDialog() <> DialogResult.OK Then Exit Sub
+        End Using
 
         Application.Run(New frmMain)
     End Sub

@@ -10,7 +10,7 @@ Public Class StartTests
     Public Sub EnForkertAdgangskodeGiverCancel()
         OnUi(Sub()
             Assert.Equal(DialogResult.Cancel, FormLoginResult("admin", "forkert"))
-            Assert.Equal(DialogResult.Abort, FormLoginResult("admin", ""))
+            Assert.Equal(DialogResult.None, FormLoginResult("admin", ""))
              End Sub)
     End Sub
 
