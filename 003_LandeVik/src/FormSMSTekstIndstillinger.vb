@@ -64,11 +64,11 @@ Public Class FormSMSTekstIndstillinger
         For Each temp In mALKode_Enhed
             With temp
                 If .kode & " " & .enhed = ComboBoxKode_Enhed_Valg.Text Then
-                    Exit For
+                    Return temp
                 End If
             End With
         Next
-        HentValgtKodeEnhed = temp
+        HentValgtKodeEnhed = Nothing
     End Function
 
     Private Sub DisplayKodeEnhed()
@@ -99,6 +99,8 @@ Public Class FormSMSTekstIndstillinger
             If mKode_Enhed Is Nothing Then
                 ' A brand-new entry gets Now() for both timestamps.
                 mKode_Enhed = New Sydalor.Util.DataLayer.Kode_Enhed(TextBoxKode_Enhed_Kode.Text, TextBoxKode_Enhed_Enhed.Text, Now(), Now())
+            Else
+                mKode_Enhed.enhed = TextBoxKode_Enhed_Enhed.Text
             End If
         Else
             mKode_Enhed.kode = TextBoxKode_Enhed_Kode.Text
@@ -112,6 +114,7 @@ Public Class FormSMSTekstIndstillinger
             Dim tempSelectedIndex As Integer = Me.ComboBoxKode_Enhed_Valg.SelectedIndex
             TextBoxKode_Enhed_UpdateTimeStamp.Text = mKode_Enhed.UpdateTimeStamp.ToString
             Me.initKode_Enhed()
+            mKode_Enhed = Nothing
             ' Setting the index fires SelectedIndexChanged, which picks the object from the new
             ' list. This lands on the same entry only while the numeric kode order is unchanged.
             ComboBoxKode_Enhed_Valg.SelectedIndex = tempSelectedIndex
@@ -174,11 +177,11 @@ Public Class FormSMSTekstIndstillinger
         For Each temp In mALKode_fejl
             With temp
                 If .kode & " " & .fejl = ComboBoxKode_Fejl_Valg.Text Then
-                    Exit For
+                    Return temp
                 End If
             End With
         Next
-        HentValgtKodeFejl = temp
+        HentValgtKodeFejl = Nothing
     End Function
 
     Private Sub DisplayKodeFejl()
@@ -206,6 +209,8 @@ Public Class FormSMSTekstIndstillinger
             mKode_fejl = Sydalor.Util.DataLayer.Kode_fejl.HentFraKode(TextBoxKode_Fejl_Kode.Text)
             If mKode_fejl Is Nothing Then
                 mKode_fejl = New Sydalor.Util.DataLayer.Kode_fejl(TextBoxKode_Fejl_Kode.Text, TextBoxKode_Fejl_Fejl.Text, Now(), Now())
+            Else
+                mKode_fejl.fejl = TextBoxKode_Fejl_Fejl.Text
             End If
         Else
             mKode_fejl.kode = TextBoxKode_Fejl_Kode.Text
@@ -218,6 +223,7 @@ Public Class FormSMSTekstIndstillinger
             Dim tempSelectedIndex As Integer = Me.ComboBoxKode_Fejl_Valg.SelectedIndex
             TextBoxKode_Fejl_UpdateTimeStamp.Text = mKode_fejl.UpdateTimeStamp.ToString
             Me.initKode_Fejl()
+            mKode_fejl = Nothing
             ' This fires SelectedIndexChanged and rebinds mKode_fejl from the reloaded list.
             ComboBoxKode_Fejl_Valg.SelectedIndex = tempSelectedIndex
         End If
@@ -277,11 +283,11 @@ Public Class FormSMSTekstIndstillinger
         For Each temp In mALHardCodedTextSMS
             With temp
                 If .HardCodedText & " " & .ShortText = ComboBoxHardCodedTextSMS_Valg.Text Then
-                    Exit For
+                    Return temp
                 End If
             End With
         Next
-        HentValgtHardCodedTextSMS = temp
+        HentValgtHardCodedTextSMS = Nothing
     End Function
 
     Private Sub DisplayHardCodedTextSMS()
@@ -313,12 +319,12 @@ Public Class FormSMSTekstIndstillinger
             If Not (mHardCodedTextSMS.Gem) Then
                 System.Windows.Forms.MessageBox.Show(Me, "Fejl i gem", "Fejl", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, System.Windows.Forms.MessageBoxDefaultButton.Button1)
             Else
-                tempSelectedIndex = ComboBoxHardCodedTextSMS_Valg.SelectedIndex
+                Dim tempText As String = mHardCodedTextSMS.HardCodedText & " " & mHardCodedTextSMS.ShortText
                 TextBoxHardCodedTextSMS_UpdateTimeStamp.Text = mHardCodedTextSMS.UpdateTimeStamp.ToString
                 initHardCodedTextSMS()
                 ' This combo has Sorted = True, so the index follows alphabetical display order.
-                ' If the edited text moves the entry in that order, the old index selects a
-                ' different one.
+                ' The entry is therefore found again by its saved text rather than its old index.
+                tempSelectedIndex = ComboBoxHardCodedTextSMS_Valg.Items.IndexOf(tempText)
                 ComboBoxHardCodedTextSMS_Valg.SelectedIndex = tempSelectedIndex
             End If
         End If
