@@ -60,6 +60,7 @@ Public Class FormStatistikGrupper
         If Form.OK Then
             HentOgVisData()
         End If
+        Form.Dispose()
 
     End Sub
 
@@ -80,6 +81,7 @@ Public Class FormStatistikGrupper
                 End With
             End If
         End If
+        Form.Dispose()
     End Sub
 
     Private Sub ButtonSlet_Click(sender As Object, e As EventArgs) Handles ButtonSlet.Click
