@@ -3,6 +3,9 @@ Public Class Header
     Private mPictureSize As New Size(85, 67)
 
     Public Sub SetHeaders(headerList As List(Of HeaderClass))
+        For i As Integer = pnlPic.Controls.Count - 1 To 0 Step -1
+            pnlPic.Controls(i).Dispose()
+        Next
         pnlPic.Controls.Clear()
         ' Width is one slot per header, e.g. 8 headers give 8 * 85 = 680; height 0 is fine because
         ' Left docking fills it.
