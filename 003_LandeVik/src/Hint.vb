@@ -126,12 +126,15 @@ Public Class Hint
         ' The help text is read from the SBS BASE source. Afterwards the same instance is reopened
         ' on the customer source, so later callers find it there again.
         db.Open(LANDEVIK_DATASOURCE, "SBS BASE", "<db-user>", "<db-password>")
-        Tekst.Text = Sydalor.Util.DataLayer.MenuPunkt.HentHlpTekst(mMenuGruppe, mMenuPunkt)
-        ' Clears any selection so the text does not show highlighted.
-        Tekst.SelectedText = Nothing
-        Tekst.SelectionLength = 0
-        db.Close()
-        db.Open(CUSTOMER_DATASOURCE, CUSTOMER_INITIALCATALOG, CUSTOMER_USERID, CUSTOMER_PASSWORD)
+        Try
+            Tekst.Text = Sydalor.Util.DataLayer.MenuPunkt.HentHlpTekst(mMenuGruppe, mMenuPunkt)
+            ' Clears any selection so the text does not show highlighted.
+            Tekst.SelectedText = Nothing
+            Tekst.SelectionLength = 0
+        Finally
+            db.Close()
+            db.Open(CUSTOMER_DATASOURCE, CUSTOMER_INITIALCATALOG, CUSTOMER_USERID, CUSTOMER_PASSWORD)
+        End Try
     End Sub
 
     ''' <summary>
@@ -155,6 +158,8 @@ Public Class Hint
         g.DrawLine(sPen, mTekstBoxWidth + 1, 0, mTekstBoxWidth + 1, mTekstBoxHeight + 1)
         g.DrawLine(sPen, 0, mTekstBoxHeight + 1, mTekstBoxWidth + 1, mTekstBoxHeight + 1)
         g.DrawLine(sPen, 0, 0, 0, mTekstBoxHeight + 2)
+        sBrush.Dispose()
+        sPen.Dispose()
         Cursor = Cursors.Hand
         Visible = True
     End Sub
@@ -221,6 +226,7 @@ Public Class Hint
 
     Private Sub Tekst_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Tekst.Click
         ' After Dispose this instance must not be used again.
+        Timer1.Dispose()
         Me.Dispose()
     End Sub
 
@@ -235,6 +241,7 @@ Public Class Hint
     Dim mTekstBoxHeight As Integer = 143
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
+        Timer1.Dispose()
         Me.Dispose()
     End Sub
 
