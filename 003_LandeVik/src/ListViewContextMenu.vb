@@ -361,6 +361,7 @@ Public Class ListViewContextMenu
                     End If
                 End If
             Next
+            g.Dispose()
         End If
     End Sub
 
