@@ -273,18 +273,19 @@ Public Class ListviewParser
                     Case Else
                         HeaderSizeS = "h1"
                 End Select
-                If mHeaderUnderline = True Then mHeader = "<u>" & mHeader & "</u>"
+                Dim HeaderText As String = mHeader
+                If mHeaderUnderline = True Then HeaderText = "<u>" & HeaderText & "</u>"
 
                 If (mLogoAlignment = HorizontalAlignment.Right And mHeaderAlignment = HorizontalAlignment.Left) Or
                     (mLogoAlignment = HorizontalAlignment.Left And mHeaderAlignment = HorizontalAlignment.Right) Then
                     Writer.WriteLine("<TD COLSPAN=" & Chr(34) & MergeHeaderCols & Chr(34) & " align=" & Chr(34) & HeaderTextAlign & Chr(34) &
                                        "><FONT FACE=" & Chr(34) & "Verdana,Arial,Tahoma" & Chr(34) & " SIZE=" & Chr(34) & "1" & Chr(34) & "><" & HeaderSizeS & ">" &
-                                       mHeader & "</" & HeaderSizeS & "></FONT></TD>")
+                                       HeaderText & "</" & HeaderSizeS & "></FONT></TD>")
 
                 Else
                     Writer.WriteLine("<TD COLSPAN=" & Chr(34) & MergeHeaderCols & Chr(34) & " align=" & Chr(34) & HeaderTextAlign & Chr(34) &
                                           "><FONT FACE=" & Chr(34) & "Verdana,Arial,Tahoma" & Chr(34) & " SIZE=" & Chr(34) & "1" & Chr(34) & "><" & HeaderSizeS & ">" &
-                                          mHeader & "</" & HeaderSizeS & "></FONT></TD>")
+                                          HeaderText & "</" & HeaderSizeS & "></FONT></TD>")
                 End If
             Else
                 Writer.WriteLine("<TD COLSPAN=" & Chr(34) & MergeHeaderCols & Chr(34) & ">" & "&nbsp;" & "</TD>")
@@ -365,6 +366,10 @@ Public Class ListviewParser
             Next i
             Writer.WriteLine("</TR>")
         End If
+        For i = DataArray.GetLowerBound(0) To DataArray.GetLength(0) - 1
+            ColSumArray(i, 3) = CDbl(0)
+            ColSumArray(i, 4) = ColSumArray(i, 0)
+        Next i
         'Print Data
 
         For j = DataArray.GetLowerBound(1) To DataArray.GetLength(1) - 1
@@ -410,7 +415,7 @@ Public Class ListviewParser
         For i = DataArray.GetLowerBound(0) To DataArray.GetLength(0) - 1
             ' Override text is printed instead of any computed total for that column.
             If Trim(ColSumArray(i, 6) & "X") <> "X" Then
-                Writer.WriteLine("<TD VALIGN=" & Chr(34) & "top" & Chr(34) & " ALIGN=" & Chr(34) & ColSumArray(i, 5) & Chr(34) & " " & "NOWRAP><FONT FACE=" & Chr(34) & "Verdana,Arial,Tahoma" & Chr(34) & " SIZE=" & Chr(34) & "1" & Chr(34) & ">" & ColSumArray(i, 6) & "&nbsp;</FONT></TD>")
+                Writer.WriteLine("<TD " & ColSpan & " VALIGN=" & Chr(34) & "top" & Chr(34) & " ALIGN=" & Chr(34) & ColSumArray(i, 5) & Chr(34) & " " & "NOWRAP><FONT FACE=" & Chr(34) & "Verdana,Arial,Tahoma" & Chr(34) & " SIZE=" & Chr(34) & "1" & Chr(34) & ">" & ColSumArray(i, 6) & "&nbsp;</FONT></TD>")
             Else
                 If ColSumArray(i, 0) = True Then
                     Dim printString As String
