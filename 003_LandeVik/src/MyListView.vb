@@ -240,6 +240,7 @@ Public Class MyListView
             For i = 0 To mALListViewItems.Count - 1
                 mListView.Items.Add(GetItemToListView1(i))
             Next
+            g.Dispose()
         Else
             mListView.Columns.Add("Information", -2, HorizontalAlignment.Left)
             mListView.Items.Add("Ingen data")
@@ -323,6 +324,11 @@ Public Class MyListView
         Return lLVI
 
     End Function
+    Private Function ToStoredRow(ByVal pListViewItem As ArrayList) As Object
+        ' With mType 1 the cells are wrapped in a ListViewItemStruct with default colours.
+        If mType <> 1 Then Return pListViewItem
+        Return New ListViewItemStruct(pListViewItem, Color.FromKnownColor(KnownColor.Window), "")
+    End Function
     Private Function GetColumnName(ByVal pColumnIndex As Integer) As String
         Dim lTabIndex As Integer
 
@@ -350,13 +356,13 @@ Public Class MyListView
         Dim nColumns As Byte
 
         ' Any runtime error, such as a Column beyond the row's sub-items, jumps to the end and
-        ' returns the 0 assigned below.
+        ' returns -1.
         On Error GoTo Err_Find_Click
         bFound = False
         i = 0
         nColumns = mListView.Columns.Count - 1  ' Number of Columns
         FindInListViewColumn = i
-        ' Empty search text also returns 0. -1 is returned only when the loop runs and finds no
+        ' Empty search text returns 0. -1 is returned when the loop runs and finds no
         ' match.
         If Len(sSearchText) = 0 Then
             Exit Function
@@ -392,7 +398,9 @@ Public Class MyListView
             End If
         End If
         FindInListViewColumn = i
+        Exit Function
 Err_Find_Click:
+        FindInListViewColumn = -1
 
     End Function
     Public Function SearchListViewColumn(ByVal sSearchText As String, ByVal Column As Byte, Optional ByVal bMatchCase As Boolean = False) As Boolean
@@ -415,6 +423,7 @@ Err_Find_Click:
             lListView = mListView
             With lListView
                 .BeginUpdate()
+                On Error GoTo Err_EndUpdate
                 .FullRowSelect = True
                 ' MultiSelect is forced on because every matching row is selected, not just the
                 ' first.
@@ -468,12 +477,15 @@ Err_Find_Click:
                 Next
                 .Focus()
                 .EndUpdate()
+                On Error GoTo Err_Find_Click
             End With
             ' The count message appears only when at least one row ended up selected.
             If mListView.SelectedItems.Count > 0 Then MessageBox.Show(CStr(mListView.SelectedItems.Count) & " poster fundet", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Return bFound
         End If
 
+Err_EndUpdate:
+        mListView.EndUpdate()
 Err_Find_Click:
     End Function
     Public Sub DeselectAllListViewItems()
@@ -496,11 +508,12 @@ Err_Find_Click:
             End If
             If MessageBox.Show(s, "Spørgsmål", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
                 ' Walks SelectedItems from the end, because each Remove drops that item from
-                ' SelectedItems and shifts the later indexes. Rows leave only the ListView;
-                ' mALListViewItems still holds them, so afterwards the view count and
-                ' mALListViewItems.Count differ.
+                ' SelectedItems and shifts the later indexes. Each row also leaves
+                ' mALListViewItems at the same index, so the view count and
+                ' mALListViewItems.Count stay equal.
                 For i As Integer = mListView.SelectedItems.Count - 1 To 0 Step -1
                     Dim lListViewItem As ListViewItem = mListView.SelectedItems(i)
+                    If lListViewItem.Index < mALListViewItems.Count Then mALListViewItems.RemoveAt(lListViewItem.Index)
                     mListView.Items.Remove(lListViewItem)
                 Next
             End If
@@ -519,7 +532,7 @@ Err_Find_Click:
         '*****************************************************************
         ' Get the last column index.
         intColumn = lvwView.Columns.Count - 1
-        If intColumn < 1 Then intColumn = 1
+        If intColumn < 0 Then intColumn = 0
 
         ' Any exception ends the copy with a single message box.
         Try
@@ -547,7 +560,7 @@ Err_Find_Click:
                     With objItem            ' Row object
 
                         ' Collect column zero item.
-                        sData1 = .Text & sSeparator
+                        sData1 = .Text & If(intColumn > 0, sSeparator, "")
 
                         ' Collect rows column 1 thru x items.
                         For i = 1 To intColumn
@@ -588,7 +601,7 @@ Err_Find_Click:
         ' pListViewItem: den nye post i listviewet
         ' pEnsureVisible: indikerer om nye passer på skallen ift visible/ikke visible på listview
 
-        mALListViewItems.Add(pListViewItem)
+        mALListViewItems.Add(ToStoredRow(pListViewItem))
         ' The first row goes through Display, which clears the "Ingen data" placeholder column and
         ' creates the real headers. Later rows are only appended.
         If mALListViewItems.Count = 1 Then
@@ -608,18 +621,20 @@ Err_Find_Click:
         ' pListViewItem: den nye post i listviewet
         ' pEnsureVisible: indikerer om nye passer på skallen ift visible/ikke visible på listview
 
-        mALListViewItems.Add(pListViewItem)
+        mALListViewItems.Add(ToStoredRow(pListViewItem))
         If mALListViewItems.Count = 1 Then
             Display(Nothing)
         Else
             mListView.Items.Add(GetItemToListView1(mALListViewItems.Count - 1))
 
-            ' Per-cell colours are applied only when the array covers every sub-item, index 0
-            ' being the item itself. A shorter array leaves the row colours as built.
+            ' Per-cell colours are applied only when the array is as long as the sub-items. As in
+            ' UpdateRowInListView, colour 0 goes to the item and the first sub-item after it, and
+            ' each later sub-item takes the colour before its own index.
             If pKnownColor IsNot Nothing AndAlso pKnownColor.Length >= mListView.Items(mALListViewItems.Count - 1).SubItems.Count Then
                 mListView.Items(mALListViewItems.Count - 1).UseItemStyleForSubItems = False
-                For i As Integer = 0 To pKnownColor.Length - 1
-                    mListView.Items(mALListViewItems.Count - 1).SubItems(i).BackColor = Color.FromKnownColor(pKnownColor(i))
+                mListView.Items(mALListViewItems.Count - 1).BackColor = Color.FromKnownColor(pKnownColor(0))
+                For i As Integer = 1 To mListView.Items(mALListViewItems.Count - 1).SubItems.Count - 1
+                    mListView.Items(mALListViewItems.Count - 1).SubItems(i).BackColor = Color.FromKnownColor(pKnownColor(i - 1))
                 Next
             End If
             If pEnsureVisible Then mListView.Items(mALListViewItems.Count - 1).EnsureVisible()
@@ -641,7 +656,7 @@ Err_Find_Click:
                 pIndex = mALListViewItems.Count
             End If
 
-            mALListViewItems.Insert(pIndex, pListViewItem)
+            mALListViewItems.Insert(pIndex, ToStoredRow(pListViewItem))
             If mALListViewItems.Count = 1 Then
                 Display(Nothing)
             Else
@@ -663,13 +678,13 @@ Err_Find_Click:
         Else
             If pIndex < 0 Then
                 pIndex = 0
-            ElseIf pIndex > mALListViewItems.Count Then
-                pIndex = mALListViewItems.Count
+            ElseIf pIndex >= mALListViewItems.Count Then
+                pIndex = mALListViewItems.Count - 1
             End If
 
             ' Both the stored entry and the view item are replaced. The new item's colours, tag
             ' and group come only from pListViewItem and the colour argument.
-            mALListViewItems(pIndex) = pListViewItem
+            mALListViewItems(pIndex) = ToStoredRow(pListViewItem)
             mListView.Items(pIndex) = GetItemToListView1(pIndex)
             If pKnownColor <> KnownColor.Window Then mListView.Items(pIndex).BackColor = Color.FromKnownColor(pKnownColor)
             If pEnsureVisible Then mListView.Items(pIndex).EnsureVisible()
@@ -685,11 +700,11 @@ Err_Find_Click:
         Else
             If pIndex < 0 Then
                 pIndex = 0
-            ElseIf pIndex > mALListViewItems.Count Then
-                pIndex = mALListViewItems.Count
+            ElseIf pIndex >= mALListViewItems.Count Then
+                pIndex = mALListViewItems.Count - 1
             End If
 
-            mALListViewItems(pIndex) = pListViewItem
+            mALListViewItems(pIndex) = ToStoredRow(pListViewItem)
             Dim li As ListViewItem = GetItemToListView1(pIndex)
             If pKnownColor IsNot Nothing Then
                 If pKnownColor.Length >= mListView.Items(pIndex).SubItems.Count Then
