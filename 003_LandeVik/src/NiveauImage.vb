@@ -42,6 +42,7 @@ Public Class NiveauImage
     Private mLongText As String
     Private mShortText As String
     Private mStatus As NiveauImageState
+    Private mToolTip As System.Windows.Forms.ToolTip
 
     '** Laver egenskaber   **************************************************************************
     '*************************************************************************************************
@@ -168,7 +169,9 @@ Public Class NiveauImage
         GroupBox.Text = txt
     End Sub
     Private Sub CreateTooltip()
+        If mToolTip IsNot Nothing Then mToolTip.Dispose()
         Dim t As New System.Windows.Forms.ToolTip
+        mToolTip = t
         ' The tip appears 100 ms after hovering and stays for 5000 ms, which is 5 seconds.
         t.AutoPopDelay = 5000
         t.InitialDelay = 100
@@ -217,6 +220,13 @@ Public Class NiveauImage
     ''' </summary>
     Private Sub TextBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox1.MouseDown
         MeMouseDown(sender, e)
+    End Sub
+
+    Private Sub NiveauImage_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If mToolTip IsNot Nothing Then
+            mToolTip.Dispose()
+            mToolTip = Nothing
+        End If
     End Sub
 
 End Class
