@@ -46,9 +46,9 @@ Public Class ParkingPriceAndTime
             ErrorHandler(ex.Message, "LoadHelligdagFreeday:glbALPrice")
         End Try
         Try
-            ' Only free days from today's midnight onward are loaded, so earlier dates never count
-            ' as free.
-            Dim l As List(Of FreeDays) = FreeDays.HentAlle("(DateOfFreeDay >= CONVERT(DATETIME, '" & DateTime.Now.ToString("yyyy-MM-dd") & " 00:00:00', 102))")
+            ' All free days are loaded, so a stay that began on an earlier date is priced with
+            ' them.
+            Dim l As List(Of FreeDays) = FreeDays.HentAlle("(DateOfFreeDay IS NOT NULL)")
             For Each p As FreeDays In l
                 ' Add throws on a duplicate key, which ends loading for the rest of this list.
                 mFreedays.Add(FreedaysKey(p.Group_ID, p.DateOfFreeDay), p)
@@ -57,8 +57,8 @@ Public Class ParkingPriceAndTime
             ErrorHandler(ex.Message, "LoadHelligdagFreeday:glbALFreedays")
         End Try
         Try
-            ' As with free days, only holidays from today onward are loaded.
-            Dim l As ArrayList = Holidays.HentAlle("([DateOfHoliday] >= CONVERT(DATETIME, '" & DateTime.Now.ToString("yyyy-MM-dd") & " 00:00:00', 102))")
+            ' As with free days, all holidays are loaded.
+            Dim l As ArrayList = Holidays.HentAlle("([DateOfHoliday] IS NOT NULL)")
             For Each p As Holidays In l
                 mHolidays.Add(FormatDateYYYYMMDD(p.DateOfHoliday), p)
             Next
@@ -204,7 +204,8 @@ Public Class ParkingPriceAndTime
         Dim i As Integer
         ' zoneMin is passed ByRef through every day, so the group's free minutes are used up once
         ' per stay, not once per day.
-        Dim zoneMin As Long = (pListe.grpRoule.FreeMinuts * 60)
+        Dim zoneMin As Long = 0
+        If pListe.grpRoule IsNot Nothing Then zoneMin = (pListe.grpRoule.FreeMinuts * 60)
         Dim start As DateTime
         Dim slut As DateTime
         Do While sT = True
@@ -293,6 +294,7 @@ Public Class ParkingPriceAndTime
             If pPTid > pFreeMinStart * 60 Then
                 Dim ti As Long = pPTid - (pFreeMin * 60)
                 If ti > (pFreeMin * 60) Then ti = (pFreeMin * 60)
+                If ti < 0 Then ti = 0
                 pPTid -= ti
             End If
         End If
