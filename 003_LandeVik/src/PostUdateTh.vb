@@ -24,7 +24,8 @@ Public Class PostUdateTh
     If OtherUpdate() Then
       EndUpdate() : Return
     End If
-    If Not GetDeviceList() Then EndUpdate()
+    GetDeviceList()
+    EndUpdate()
   End Sub
   Private Sub EndUpdate()
     Try
@@ -42,6 +43,7 @@ Public Class PostUdateTh
       sql.Connection = New System.Data.SqlClient.SqlConnection(conStr)
       sql.Connection.Open()
     Catch ex As Exception
+      intFace.ErrMsg(ex.Message)
       If sql.Connection IsNot Nothing Then
         Try
           sql.Connection.Close()
@@ -76,7 +78,7 @@ Public Class PostUdateTh
       Dim ms As String = "Der er allerede en opdatering igang." & vbCrLf & l(0).KlientHash & " - " & l(0).BrugerNavn & vbCrLf & "Opdatering startet " & l(0).CreateDate.ToString
       intFace.OtherUpdate(ms) : Return True
     Else
-      Return Not intFace.doStop
+      Return intFace.doStop
     End If
   End Function
   Private Function GetDeviceList() As Boolean
