@@ -83,8 +83,7 @@ Public Class UpdatePostPayOne
         UpdatePostPay()
 
         If pUpd Is Nothing Then 'mangler data
-            If err = UpdateErr.Stopped Then Exit Sub
-            err = UpdateErr.OK
+            If err = UpdateErr.Empty_Init Then err = If(thInt.doStop, UpdateErr.Stopped, UpdateErr.OK)
         Else
             ' The lock is released and saved when the run ends, including after a stop or an error
             ' inside UpdatePostPay.
@@ -93,8 +92,7 @@ Public Class UpdatePostPayOne
 
             thInt.StatusEnd(cou, pUpd.UpdateTimeStamp)
 
-            If err = UpdateErr.Stopped Then Exit Sub
-            err = UpdateErr.OK
+            If err = UpdateErr.Empty_Init Then err = If(thInt.doStop, UpdateErr.Stopped, UpdateErr.OK)
         End If
     End Sub
     ''' <summary>
