@@ -97,6 +97,12 @@ Public Class SortableSearchableList(Of T)
 			For ii = 0 To Me.Count - 1
 
 				Dim position As Integer = Find(prop.Name, sortedList(ii))
+				If sortedList(ii) Is Nothing Then
+					' Find returns -1 for a Nothing key, so look for an unplaced item holding Nothing directly.
+					For jj As Integer = ii To Me.Count - 1
+						If prop.GetValue(Me(jj)) Is Nothing Then position = jj
+					Next
+				End If
 
 				If position <> ii Then
 					Dim tempItem As T = Me(ii)
@@ -117,7 +123,7 @@ Public Class SortableSearchableList(Of T)
 	Protected Overrides Sub RemoveSortCore()
 		' Ensure we have an unsorted list
 
-		If unsortedItems IsNot Nothing Then
+		If unsortedItems IsNot Nothing AndAlso sortPropertyValue IsNot Nothing Then
 
 			Dim currentIndex As Integer = 0
 			Dim newIndex As Integer
@@ -147,6 +153,8 @@ Public Class SortableSearchableList(Of T)
 			End While
 
 			OnListChanged(New ListChangedEventArgs(ListChangedType.Reset, -1))
+
+			sortPropertyValue = Nothing
 
 		End If
 	End Sub
@@ -179,7 +187,7 @@ Public Class SortableSearchableList(Of T)
 			Dim i As Integer
 			For i = 0 To Me.Count - 1
 				item = Items(i)
-				If propInfo.GetValue(item, Nothing).Equals(key) Then
+				If Object.Equals(propInfo.GetValue(item, Nothing), key) Then
 					itemId = i
 				End If
 			Next
