@@ -22,6 +22,7 @@ Public Class StatusTimer
     Public Sub New(ByVal pTime As Integer, ByRef pTextBox As TextBox)
         lTimer = New System.Timers.Timer(pTime)
         mTextBox = pTextBox
+        lTimer.SynchronizingObject = pTextBox
         AddHandler lTimer.Elapsed, AddressOf OnTimedEventTextBox
         lTimer.AutoReset = False
         lTimer.Enabled = True
@@ -30,6 +31,7 @@ Public Class StatusTimer
     Public Sub New(ByVal pTime As Integer, ByRef pLabel As Label)
         lTimer = New System.Timers.Timer(pTime)
         mLabel = pLabel
+        lTimer.SynchronizingObject = pLabel
         AddHandler lTimer.Elapsed, AddressOf OnTimedEventLabel
         lTimer.AutoReset = False
         lTimer.Enabled = True
