@@ -79,6 +79,7 @@ Public Class SwippData
       data.transactionID_ = re.GetString(5)
       data.createDate_ = re.GetDateTime(6)
     Catch ex As Exception
+      data = Nothing
     End Try
     Return data
   End Function
