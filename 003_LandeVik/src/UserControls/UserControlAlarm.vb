@@ -24,6 +24,7 @@ Public Class UserControlAlarm
     End Sub
 
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Visible Then
             mSaveColumnWidth = True
         Else
