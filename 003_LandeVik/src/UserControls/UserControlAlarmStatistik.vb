@@ -44,6 +44,7 @@ Public Class UserControlAlarmStatistik
     ''' Widths are saved only when the control is hidden after it has been shown at least once.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             mSaveColumnWidth = True
         Else
@@ -228,7 +229,7 @@ Public Class UserControlAlarmStatistik
     Private Sub UpdateProgressBar()
         mProgressBarValue += 1
         TextBoxCount.Text = mProgressBarValue.ToString
-        ProgressBar1.Value = mProgressBarValue
+        ProgressBar1.Value = Math.Min(mProgressBarValue, ProgressBar1.Maximum)
         ProgressBar1.Refresh()
         TextBoxCount.Refresh()
         ' This lets the bar repaint during the loop. Other UI events, such as another OK click,
