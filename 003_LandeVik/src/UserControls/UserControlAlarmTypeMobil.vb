@@ -18,6 +18,7 @@ Public Class UserControlAlarmTypeMobil
     End Sub
 
     Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         Dim aValue As Boolean = Visible
     End Sub
 
@@ -83,9 +84,10 @@ Public Class UserControlAlarmTypeMobil
             Me.ListBoxVIEWAlarmTypeMobil.Items.Add(vatm.Alarm)
         Next
         Me.ListBoxVIEWAlarmTypeMobil.SelectedIndex = -1
-        ' The combo handler ignores index -1, so mAlarmType keeps the previously chosen type after
-        ' this reset.
+        ' The combo handler ignores index -1, so mAlarmType is cleared here together with the
+        ' combo.
         Me.ComboBoxAlarmType.SelectedIndex = -1
+        mAlarmType = Nothing
         Me.ComboBoxAlarmType.Text = ""
         Me.TextBoxDescription.Text = ""
     End Sub
