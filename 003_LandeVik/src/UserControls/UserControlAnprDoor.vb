@@ -23,6 +23,7 @@ Public Class UserControlAnprDoor
     End Sub
 
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             Init()
             mSaveColumnWidth = True
