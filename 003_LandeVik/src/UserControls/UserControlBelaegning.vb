@@ -31,6 +31,7 @@ Public Class UserControlBelaegning
     ''' that was never shown does not overwrite the stored widths.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             Me.mSaveColumnWidth = True
         Else
@@ -660,6 +661,7 @@ Public Class UserControlBelaegning
     Public Function ChangeMaster(master As String, changeAt As Long) As UserControl Implements MainUserinterface.ChangeMaster
         If (lastChange <> changeAt) Or (currentMaster <> master) Then
             listContext.ClearListView()
+            mDataList.Clear()
             Me.Init()
         End If
         lastChange = changeAt
