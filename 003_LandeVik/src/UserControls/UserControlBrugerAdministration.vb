@@ -19,6 +19,7 @@ Public Class UserControlBrugerAdministration
         ' Add any initialization after the InitializeComponent() call.
     End Sub
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         Dim flag As Boolean = Me.Visible
     End Sub
 
@@ -177,11 +178,11 @@ Public Class UserControlBrugerAdministration
     Private Sub ButtonBrugerRemove_Click(sender As Object, e As EventArgs) Handles ButtonBrugerRemove.Click
         If Not mSelectedBruger Is Nothing And ListBoxBruger.SelectedIndex <> -1 Then
             mSelectedBruger.Slet()
-            ListBoxBruger.Items.RemoveAt(ListBoxBruger.SelectedIndex)
 
             For i As Integer = 0 To mALBruger.Count - 1
                 If mALBruger(i).ID = mSelectedBruger.ID Then
                     mALBruger.RemoveAt(i)
+                    ListBoxBruger.Items.RemoveAt(i)
                     Exit For
                 End If
             Next
