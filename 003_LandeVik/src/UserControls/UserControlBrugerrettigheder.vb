@@ -26,6 +26,7 @@ Public Class UserControlBrugerrettigheder
     End Sub
 
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
 
         End If
@@ -124,6 +125,10 @@ Public Class UserControlBrugerrettigheder
         Dim lvi As ListViewItem
 
         ListViewMenuPunkt.Items.Clear()
+
+        If mBrugerMenu Is Nothing Then
+            Exit Sub
+        End If
 
         For Each mVIEWBaseMenuPunktAdgang As VIEWBaseMenuPunktAdgang In mALVIEWBaseMenuPunktAdgang
 
