@@ -123,6 +123,7 @@ Public Class UserControlCheckedListBoxAutomater
     End Property
 
     Dim mOnlyActive As Boolean
+    Dim mALDevices_ID As List(Of Long)
 
     Public Sub FillCheckedListBoxAutomater(ByVal pOnlyActive As Boolean, Optional ByVal pALDevices_ID As List(Of Long) = Nothing)
 
@@ -145,9 +146,9 @@ Public Class UserControlCheckedListBoxAutomater
             where = Sydalor.Util.DataLayer.TreeViewItems.Variable.Device_ID.ToString() & " IN (" & where & ") "
         End If
 
-        ' Kept so the refresh menu can reload with the same active flag. Refresh passes no ID
-        ' list, so it drops any ID filter.
+        ' Kept so the refresh menu can reload with the same active flag and ID filter.
         mOnlyActive = pOnlyActive
+        mALDevices_ID = pALDevices_ID
 
         With s
             .Append("(ItemType = 'MP104'OR ItemType = 'ST609')")
@@ -411,7 +412,7 @@ Public Class UserControlCheckedListBoxAutomater
     End Sub
 
     Private Sub MenuItemUpdate_Click(sender As Object, e As EventArgs) Handles MenuItemUpdate.Click
-        Call FillCheckedListBoxAutomater(mOnlyActive)
+        Call FillCheckedListBoxAutomater(mOnlyActive, mALDevices_ID)
     End Sub
 End Class
 End Namespace
