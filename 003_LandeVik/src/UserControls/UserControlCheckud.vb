@@ -180,6 +180,7 @@ Public Class UserControlCheckud
     ''' chosen mode, then calculates time and price. It returns False after showing a message.
     ''' </summary>
     Private Function ValidateFields(PtestType As TestType) As Boolean
+        ButtonSend.Enabled = False
         If TextBoxBilletNr.Text = "" Then
             MessageBox.Show("Indcheck Nr. skal udfyldes", "Fejl", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             TextBoxBilletNr.Focus()
@@ -297,7 +298,14 @@ Public Class UserControlCheckud
                     Return False
                 End If
 
-                mCheckoutData.SetData(DateTime.Now, Integer.Parse(TextBoxBelob.Text))
+                Dim tBelob As Integer
+                If Not Integer.TryParse(TextBoxBelob.Text, tBelob) Then
+                    MessageBox.Show("Beløb " & TextBoxBelob.Text & " ikke gyldig", "Fejl", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                    TextBoxBelob.Focus()
+                    Return False
+                End If
+
+                mCheckoutData.SetData(DateTime.Now, tBelob)
                 CalcTidPris(mCheckoutData)
             Case TestType._NU
                 ' CalcTidPris then sets the checkout time to the current time.
@@ -336,9 +344,9 @@ Public Class UserControlCheckud
             If (pchkData.amount < 0) Or (pchkData.amount > mParkeringsTid.Pris) Then pchkData.amount = mParkeringsTid.Pris
         End If
 
-        ' The "h" format gives only the hours part of the span, with days dropped. Example: 26 h
-        ' 30 min shows as "2:30".
-        lbTid.Text = (pchkData.outTime - pchkData.inTime).ToString("h\:mm")
+        ' The whole days are counted into the hours. Example: 26 h 30 min shows as "26:30".
+        Dim tSpan As TimeSpan = pchkData.outTime - pchkData.inTime
+        lbTid.Text = Math.Floor(tSpan.TotalHours).ToString & ":" & tSpan.ToString("mm")
         lbBetaltTid.Text = mParkeringsTid.BetaltTid
         If pchkData.amount < 0 Then
             lbPris.Text = "Auto"
@@ -378,6 +386,7 @@ Public Class UserControlCheckud
         If mCheckoutData.device Is Nothing Or mCheckoutData.inchk Is Nothing Then Exit Sub
 
         sendTxt=""
+        ButtonSend.Enabled = False
 
         LabelSendCommand.Text = mCheckoutData.Print() & " vent!"
         mCheckoutData.inchk.CheckOut(mCheckoutData.device.Group_ID, mCheckoutData.outTime, mCheckoutData.amount * 100, glbUserLogedOn.Navn, glbSBS_KLIENT_HASHCODE)
