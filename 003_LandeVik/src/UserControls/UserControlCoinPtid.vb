@@ -30,6 +30,7 @@ Public Class UserControlCoinPtid
 
 
     Protected Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             mSaveColumnWidth = True
         Else
@@ -227,7 +228,7 @@ Public Class UserControlCoinPtid
     Private Sub UpdateProgressBar()
         mProgressBarValue += 1
         TextBoxCount.Text = mProgressBarValue.ToString
-        ProgressBar1.Value = mProgressBarValue
+        ProgressBar1.Value = Math.Min(mProgressBarValue, ProgressBar1.Maximum)
         ProgressBar1.Refresh()
         TextBoxCount.Refresh()
         ' The fill runs on the UI thread. DoEvents repaints the bar and keeps the window
