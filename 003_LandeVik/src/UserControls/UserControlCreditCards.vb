@@ -44,8 +44,10 @@ Public Class UserControlCreditCards
     Private currentMaster As String = ""
     Private lastChange As Long = -1
     Private lastDubChk As DateTime = New Date(0)
+    Private mFakturaMenuAdded As Boolean = False
 
     Protected Overrides Sub OnVisibleChanged(e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Visible Then
         Else
         End If
@@ -72,7 +74,8 @@ Public Class UserControlCreditCards
         ' "1 = 1" is a condition that matches every row.
         mAL = Faktura.HentAlle("1 = 1")
         If Not mAL Is Nothing Then
-            If mAL.Count > 0 Then
+            If mAL.Count > 0 And Not mFakturaMenuAdded Then
+                mFakturaMenuAdded = True
                 ContextMenuListView.MenuItems.Add("-")
                 ContextMenuListView.MenuItems.Add("Udskriv faktura", AddressOf UdskrivFaktura_Click)
             End If
@@ -896,9 +899,11 @@ Public Class UserControlCreditCards
             '
             Dim mTotal As Double
             Dim mtotalinklmoms As Double
-            ' This reads the total shown by the last update. If the text box is empty, CDbl
-            ' throws, so an update with data must have run first.
-            mtotalinklmoms = CDbl(TextBoxAmountTotal.Text)
+            ' This reads the total shown by the last update. If the text box is empty, the total
+            ' is taken as 0.
+            If TextBoxAmountTotal.Text <> "" Then
+                mtotalinklmoms = CDbl(TextBoxAmountTotal.Text)
+            End If
             ' The transaction total includes VAT, so this strips it by multiplying by 100 / (100 +
             ' MomsPct). With 25 % and a total of 1250 kr., that gives 1250 * (1 - 25/125) = 1000
             ' kr.
