@@ -51,7 +51,7 @@ Public Class UserControlDetailTransAction
                 mShowHHmmMenuBr = listContext.AddMenu("-", Nothing, False)
                 mShowHHmmMenu = listContext.AddMenu("Vis tid som [HH:mm]", AddressOf MenuItemShowHHmmMenu_Click, False)
             Case Pay_Parm_Name.Gebyr
-                Me.TextBoxGebyrTotal.Visible = False
+                Me.TextBoxGebyrTotal.Visible = True
                 Me.GroupBoxTransAction.Tag = "Transaktioner med gebyr"
         End Select
         Me.GroupBoxTransAction.Text = Me.GroupBoxTransAction.Tag
@@ -64,6 +64,7 @@ Public Class UserControlDetailTransAction
     ''' once. This keeps the designer widths from overwriting stored ones before first display.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             mSaveColumnWidth = True
         ElseIf mSaveColumnWidth Then
@@ -604,18 +605,19 @@ Public Class UserControlDetailTransAction
                     oListViewItemStruct = New MyListView.ListViewItemStruct(alRow, mTotalColor, "")
                     oListViewItemStruct.oTag = totCoinsDevIDAndAmountGebyr
                     mALRowsToListView.Add(oListViewItemStruct)
+
+                    alRow = New ArrayList
+                    alRow.Add("Ialt")
+                    alRow.Add("")
+                    alRow.Add("")
+                    alRow.Add(totDeviceIDAndAmountGebyr.Amount100Str)
+                    alRow.Add(totDeviceIDAndAmountGebyr.Gebyr)
+                    alRow.AddRange(New String() {"", "", "", "", ""})
+                    alRow.Add(totDeviceIDAndAmountGebyr.pTidStr(showHHmm))
+                    oListViewItemStruct = New MyListView.ListViewItemStruct(alRow, Color.White, mGrandTotalColor, "")
+                    oListViewItemStruct.oTag = totDeviceIDAndAmountGebyr
+                    mALRowsToListView.Add(oListViewItemStruct)
                 End If
-                alRow = New ArrayList
-                alRow.Add("Ialt")
-                alRow.Add("")
-                alRow.Add("")
-                alRow.Add(totDeviceIDAndAmountGebyr.Amount100Str)
-                alRow.Add(totDeviceIDAndAmountGebyr.Gebyr)
-                alRow.AddRange(New String() {"", "", "", "", ""})
-                alRow.Add(totDeviceIDAndAmountGebyr.pTidStr(showHHmm))
-                oListViewItemStruct = New MyListView.ListViewItemStruct(alRow, Color.White, mGrandTotalColor, "")
-                oListViewItemStruct.oTag = totDeviceIDAndAmountGebyr
-                mALRowsToListView.Add(oListViewItemStruct)
                 TextBoxAmountTotal.Text = totDeviceIDAndAmountGebyr.Amount100Str
                 TextBoxGebyrTotal.Text = totDeviceIDAndAmountGebyr.Gebyr
         End Select
