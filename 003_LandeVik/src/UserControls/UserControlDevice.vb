@@ -21,7 +21,7 @@ Public Class UserControlDevice
 
 
         End If
-
+        MyBase.OnVisibleChanged(e)
     End Sub
     Private Sub setText(ByRef pText As String)
 
