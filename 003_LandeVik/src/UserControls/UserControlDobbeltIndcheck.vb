@@ -33,6 +33,7 @@ Public Class UserControlDobbeltIndcheck
                 SaveColumnWidth(mUserControlName, ListViewDblInd)
             End If
         End If
+        MyBase.OnVisibleChanged(e)
     End Sub
 
     Private Sub PictureClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxClose.Click
