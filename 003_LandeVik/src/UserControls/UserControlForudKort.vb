@@ -189,6 +189,7 @@ Public Class UserControlForudKort
     ''' Widths are saved only when the control is hidden after having been shown at least once.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             mSaveColumnWidth = True
         Else
@@ -292,9 +293,9 @@ Public Class UserControlForudKort
         w = GetColumnWidth(mUserControlName, "Betaling")
         colDefs.Add(New MyListView.ColumnStruct("Betaling", w, HorizontalAlignment.Left))
 
-        ' BETWEEN includes both ends at minute precision. An end of "23:59" means 23:59:00, so
-        ' payments later in that last minute fall outside.
-        Dim fraTilDatoTid As String = " between CONVERT(DATETIME, '" & DateTimePickerFraDato.Value.ToString("yyyy-MM-dd") & " " & SqlTid(ComboBoxFraTid.Text, "00:00") & "', 102) and CONVERT(DATETIME, '" & DateTimePickerTilDato.Value.ToString("yyyy-MM-dd") & " " & SqlTid(ComboBoxTilTid.Text, "23:59") & "', 102) "
+        ' BETWEEN includes both ends. The end runs to the last moment of its minute, so with
+        ' "23:59" payments in the last minute of the end day are included.
+        Dim fraTilDatoTid As String = " between CONVERT(DATETIME, '" & DateTimePickerFraDato.Value.ToString("yyyy-MM-dd") & " " & SqlTid(ComboBoxFraTid.Text, "00:00") & "', 102) and CONVERT(DATETIME, '" & DateTimePickerTilDato.Value.ToString("yyyy-MM-dd") & " " & SqlTid(ComboBoxTilTid.Text, "23:59") & ":59.997', 102) "
         mALRowsToListView = getKortData(fraTilDatoTid, automater)
         If mainInt.RegNrWithInchk Then
             Dim fraDato As String = DateFunctions.FormatDateDD_MM_YYYY(DateTimePickerFraDato.Value, DateFunctions.Delimiter.Minus)
@@ -352,8 +353,8 @@ Public Class UserControlForudKort
         Return res
     End Function
     ''' <summary>
-    ''' Returns how many rows were added, or 0 when no reader is returned. A read error is only
-    ''' written to the console, and the rows already read stay in resList.
+    ''' Returns how many rows were added, or 0 when no reader is returned. A read error is
+    ''' written to the console and shown to the user, and the rows already read stay in resList.
     ''' </summary>
     Private Function getDebit(ByRef resList As SortedSet(Of KortData), ByVal fraTilDatoTid As String, ByVal automater As String) As Long
         Dim sSql As String
@@ -376,6 +377,7 @@ Public Class UserControlForudKort
             End While
         Catch ex As Exception
             Console.WriteLine("UserControlForudKort.getDebit:" & ex.Message)
+            MessageBox.Show(CType(Me, IWin32Window), "Ikke alle betalinger kunne hentes. Listen er ufuldstændig." & vbCrLf & ex.Message, "Information", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         Finally
             ' Closes the reader on success, on error and when parsing fails.
             sdr.Close()
@@ -409,6 +411,7 @@ Public Class UserControlForudKort
             End While
         Catch ex As Exception
             Console.WriteLine("UserControlForudKort.getKredit:" & ex.Message)
+            MessageBox.Show(CType(Me, IWin32Window), "Ikke alle betalinger kunne hentes. Listen er ufuldstændig." & vbCrLf & ex.Message, "Information", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         Finally
             sdr.Close()
         End Try
