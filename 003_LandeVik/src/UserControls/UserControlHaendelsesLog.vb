@@ -44,6 +44,7 @@ Public Class UserControlHaendelsesLog
                 [global].SaveColumnWidth(mUserControlName, ListViewHaendelsesLog)
             End If
         End If
+        MyBase.OnVisibleChanged(e)
     End Sub
 
     Private Sub PictureBoxClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBoxClose.Click
@@ -540,7 +541,7 @@ Public Class UserControlHaendelsesLog
         ''' <summary>
         ''' Orders events by clientTime, then by _count, so events with the same time stay in the
         ''' order they were added. SortedSet.Add drops an item when Compare returns 0, so two items
-        ''' are kept apart only while their time, _count, deviceID or text differ.
+        ''' are kept apart only while their time, _count, deviceID, type or text differ.
         ''' </summary>
         Public Class HaenDataComp
             Implements IComparer(Of HaenData)
@@ -575,6 +576,10 @@ Public Class UserControlHaendelsesLog
                 '
                 ' then compare type, returnement will be -1, 0, 1
                 res = String.Compare(x.type, y.type)
+                If res <> 0 Then
+                    ' different
+                    Return res
+                End If
                 '
                 ' finally compare text, returnement will be -1, 0, 1
                 res = x._count - y._count
@@ -719,6 +724,7 @@ Public Class UserControlHaendelsesLog
                 End If
             End While
         Catch ex As Exception
+            Console.WriteLine("UserControlHaendelsesLog.getIndcheck:" + ex.Message)
         Finally
             reader.Close()
         End Try
