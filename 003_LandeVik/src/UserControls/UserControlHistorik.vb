@@ -42,6 +42,7 @@ Public Class UserControlHistorik
                 SaveColumnWidth(mUserControlName, ListViewHistorik)
             End If
         End If
+        MyBase.OnVisibleChanged(e)
     End Sub
 
     Private Sub PictureClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxClose.Click
@@ -171,11 +172,15 @@ Public Class UserControlHistorik
 
             lLine = GetCommand(lHistorikData.command)
             ' The first record is measured from midnight of its own day, and the last record is
-            ' measured to 23:59:59 of its day. With a single record only the midnight branch runs.
+            ' measured from the previous record and, if that gap is OK, to 23:59:59 of its day.
+            ' With a single record only the midnight branch runs.
             If lHistorikDataCounter = 0 Then
                 lKnowColorAndDiff = GetFirstKnownColorAndDiff(lHistorikData.tidDT)
             ElseIf lHistorikDataCounter = lHistorikDatas.Count - 1 Then
-                lKnowColorAndDiff = GetLastKnownColorAndDiff(lHistorikData.tidDT)
+                lKnowColorAndDiff = GetKnownColorAndDiff(lHistorikData.tidDT, lLastDatetime)
+                If lKnowColorAndDiff.satstus = KnownColorAndDiff.Status.OK Then
+                    lKnowColorAndDiff = GetLastKnownColorAndDiff(lHistorikData.tidDT)
+                End If
             Else
                 lKnowColorAndDiff = GetKnownColorAndDiff(lHistorikData.tidDT, lLastDatetime)
             End If
