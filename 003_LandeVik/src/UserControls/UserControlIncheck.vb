@@ -41,6 +41,7 @@ Public Class UserControlIncheck
                 [Global].SaveColumnWidth(mUserControlName, ListViewIndebilsliste)
             End If
         End If
+        MyBase.OnVisibleChanged(e)
     End Sub
 
     Private Sub setText(ByRef pText As String)
