@@ -16,6 +16,7 @@ Public Class UserControlKommunication
     End Sub
 
     Protected Overloads Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
         End If
     End Sub
