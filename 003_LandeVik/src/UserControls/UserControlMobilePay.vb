@@ -32,6 +32,7 @@ Public Class UserControlMobilePay
     ''' least once.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Visible Then
             mSaveColumnWidth = True
         Else
@@ -204,7 +205,7 @@ Public Class UserControlMobilePay
         If rd Is Nothing Then
             Return returObj
         End If
-        ' A read error is written to the console only, and the rows read before it are still
+        ' A read error is written to the console and shown to the user, and no rows are
         ' returned. The reader is closed either way.
         Try
             While rd.Read
@@ -216,6 +217,8 @@ Public Class UserControlMobilePay
             End While
         Catch ex As Exception
             Console.WriteLine("UserControlMobilePay.getData:" & ex.Message)
+            returObj.Clear()
+            MessageBox.Show(Me, "Betalinger kunne ikke læses: " & ex.Message, "Fejl", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Finally
             rd.Close()
         End Try
@@ -262,12 +265,13 @@ Public Class UserControlMobilePay
         If ComboBoxFelt.SelectedIndex <> -1 Then
             Try
 
-                ' Any exception from the search is swallowed, so a failed search shows no message.
+                ' Any exception from the search is shown to the user as an error message.
                 If listContext.ListViewShow.SearchListViewColumn(TextBoxFind.Text, CByte(ComboBoxFelt.SelectedIndex), False) = False Then
                     MessageBox.Show(Me, TextBoxFind.Text & " findes ikke i " & ComboBoxFelt.Text & ".", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 End If
 
             Catch ex As Exception
+                MessageBox.Show(Me, "Søgningen fejlede: " & ex.Message, "Fejl", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             End Try
         End If
     End Sub
