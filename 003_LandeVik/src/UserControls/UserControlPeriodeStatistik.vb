@@ -37,6 +37,7 @@ Public Class UserControlPeriodeStatistik
     ''' Column widths are saved only on hiding after the control has been shown at least once.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             mSaveColumnWidth = True
         Else
@@ -108,7 +109,7 @@ Public Class UserControlPeriodeStatistik
             weekdata.week = wkNo
             ' When week 2 follows, the previous entry is relabelled week 1 of the following year,
             ' so a Monday that the calendar numbers 52 or 53 becomes week 1.
-            If weekdata.week = 2 And mALWeeks.Count > 0 Then
+            If weekdata.week = 2 AndAlso mALWeeks.Count > 0 AndAlso mALWeeks(mALWeeks.Count - 1).week <> 1 Then
                 mALWeeks(mALWeeks.Count - 1).week = 1
                 mALWeeks(mALWeeks.Count - 1).year += 1
             End If
@@ -229,13 +230,15 @@ Public Class UserControlPeriodeStatistik
     End Property
 
     Private Sub MenuItemGruppe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemGruppe.Click
-        Dim dialog As New FormStatistikGrupper
-        dialog.ShowDialog()
+        Using dialog As New FormStatistikGrupper
+            dialog.ShowDialog()
+        End Using
     End Sub
 
     Private Sub MenuItemGruppeMedlemmer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemGruppeMedlemmer.Click
-        Dim dialog As New FormStatistikGruppeMedlemmer
-        dialog.ShowDialog()
+        Using dialog As New FormStatistikGruppeMedlemmer
+            dialog.ShowDialog()
+        End Using
     End Sub
 
     Public Function ChangeMaster(master As String, changeAt As Long) As UserControl Implements MainUserinterface.ChangeMaster
