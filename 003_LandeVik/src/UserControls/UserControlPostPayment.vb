@@ -50,6 +50,7 @@ Public Class UserControlPostPayment
         Else
             If mSaveColumnWidth Then SaveColumnWidth(mUserControlName, lwPostPayment)
         End If
+        MyBase.OnVisibleChanged(e)
     End Sub
     Private Sub PictureClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxClose.Click
         mainInt.ShowNavigationInRightPanel()
@@ -78,7 +79,7 @@ Public Class UserControlPostPayment
 
         ' A field no longer offered, for example after a setting changed, is cleared so no stale
         ' field is searched.
-        If comboText.Contains(ComboBoxFelt.SelectedText) = False Then
+        If comboText.Contains(ComboBoxFelt.Text) = False Then
             ComboBoxFelt.Text = ""
             ComboBoxFelt.SelectedIndex = -1
         End If
@@ -172,11 +173,15 @@ Public Class UserControlPostPayment
                     lwPostPayment.FullRowSelect = True
                     lwPostPayment.MultiSelect = True
                     For Each item As ListViewItem In lwPostPayment.Items
-                        Dim time As String = item.SubItems(9).Text
+                        Dim time As String = item.SubItems(tidCol).Text
                         ' Rows showing "-" are skipped and stay unselected from the clearing
                         ' above.
                         If time <> "-" Then
                             Dim tid As Int32 = ParseInt32(time, Int32.MinValue)
+                            If showHHmm Then
+                                Dim pp As PostPayment = TryCast(item.Tag, PostPayment)
+                                If pp IsNot Nothing Then tid = ParseInt32(pp.Tid(False), Int32.MinValue)
+                            End If
                             item.Selected = ((tid >= minTid) And (tid <= maxTid))
                         End If
                     Next
@@ -637,7 +642,12 @@ Public Class UserControlPostPayment
                 Dim pd As PrintKvitteringData = PrintKvitteringData.LoadData("kvittering")
                 ' An empty receipt name falls back to the current master.
                 If pd.name.text.Length < 1 Then pd.name.text = currentMaster
-                Dim k As New PrintKvittering(pd) With {.runNr = Int32.Parse(pp.Billet), .regNr = pp.regNr, .amount100 = CType(pp.Kr100, Integer), .payTime = pp.Udcheckningstid, .startTime = pp.Indcheckningstid, .card = pp.kortNr}
+                Dim runNr As Int32
+                If Not Int32.TryParse(pp.Billet, runNr) Then
+                    MessageBox.Show(Me, "Ugyldigt billetnummer: '" & pp.Billet & "'", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+                    Exit Sub
+                End If
+                Dim k As New PrintKvittering(pd) With {.runNr = runNr, .regNr = pp.regNr, .amount100 = CType(pp.Kr100, Integer), .payTime = pp.Udcheckningstid, .startTime = pp.Indcheckningstid, .card = pp.kortNr}
                 ' The receipt ends at the payment time.
                 k.endTime = k.payTime
                 Dim solB As SolBase = SolBase.GetInstance
@@ -816,7 +826,7 @@ Public Class UserControlPostPayment
             'Skriv øvrige søgevilkår
             If pWhere.Length > 0 Then str += " and " & pWhere
 
-            Dim sort As String = "ORDER BY TransactionTimeStampOutcheckDT,TransactionTimeStampIncheckdt DESC"
+            Dim sort As String = " ORDER BY TransactionTimeStampOutcheckDT,TransactionTimeStampIncheckdt DESC"
 
             'Skriv sorteringen
             str += sort
