@@ -27,6 +27,7 @@ Public Class UserControlPropertyPage
     End Sub
 
     Protected Overrides Sub OnVisibleChanged(e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         Dim b As Boolean = Visible
     End Sub
 
@@ -96,6 +97,7 @@ Public Class UserControlPropertyPage
 
     Private Sub ButtonStamdata_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonStamdata.Click
         ShowTabPage(GroupBoxStamdata)
+        If Not mTreeNoteInterface Is Nothing Then SetValues(mTreeNoteInterface)
     End Sub
 
 #End Region
@@ -188,18 +190,21 @@ Public Class UserControlPropertyPage
             ' copy.
             myStream = ifd.OpenFile
             If Not (myStream Is Nothing) Then
-                Dim image As String = ifd.FileName
+                Try
+                    Dim image As String = ifd.FileName
 
-                Dim newImage As String = CopyIconBillede(image)
+                    Dim newImage As String = CopyIconBillede(image)
 
-                If Not String.IsNullOrEmpty(newImage) Then
-                    ChangeIconBillede(newImage)
-                Else
+                    If Not String.IsNullOrEmpty(newImage) Then
+                        ChangeIconBillede(newImage)
+                    Else
 
-                    MessageBox.Show(Me, "Der opstod en fejl ved kopiering af nyt billede. Prøv igen.", "Fejl", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-                End If
+                        MessageBox.Show(Me, "Der opstod en fejl ved kopiering af nyt billede. Prøv igen.", "Fejl", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                    End If
 
-                myStream.Close()
+                Finally
+                    myStream.Close()
+                End Try
             End If
         End If
 
@@ -246,7 +251,14 @@ Public Class UserControlPropertyPage
         If File.Exists(pImage) Then
             ' Image.FromFile throws if the file is not a readable image, so only a loadable image
             ' reaches the text box.
-            Dim img As Image = Image.FromFile(pImage) 'Loads picture into temp memory
+            Dim img As Image
+            Try
+                img = Image.FromFile(pImage) 'Loads picture into temp memory
+            Catch ex As OutOfMemoryException
+                MessageBox.Show(Me, "Filen er ikke et gyldigt billede.", "Fejl", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                Return
+            End Try
+            img.Dispose()
             'Replace to the new Image for the skin picture 
             Dim name As String = Path.GetFileName(pImage) '' Extract Name
 
