@@ -89,7 +89,7 @@ Public Class UserControlSoegIndCheck
                     res.ref.Add(StorePhone(res.phoneStore))
                 End If
             Catch ex As Exception
-                'nop
+                Return Nothing
             End Try
             Return res
         End Function
@@ -103,7 +103,7 @@ Public Class UserControlSoegIndCheck
                 Else
                     udTid = re.GetDateTime(3)
                 End If
-                beloeb = re.GetString(4)
+                beloeb = If(re.IsDBNull(4), "", re.GetString(4))
                 If mi.OreInAmount Then
                     If re.IsDBNull(5) Then
                         If beloeb.Length > 0 Then beloeb &= ",00"
@@ -112,7 +112,7 @@ Public Class UserControlSoegIndCheck
                         beloeb = (IN64 \ 100).ToString & "," & (IN64 Mod 100).ToString("0#")
                     End If
                 End If
-                St = re.GetString(6)
+                St = If(re.IsDBNull(6), "", re.GetString(6))
                 If Not String.IsNullOrEmpty(St) AndAlso St <> "INDE" Then mStatus = St
                 ix = 4
                 If mi.RegNrWithInchk Then ix += 1
@@ -234,6 +234,7 @@ Public Class UserControlSoegIndCheck
         tbKortnr.Left = LabelKortNr.Left + LabelKortNr.Width
     End Sub
     Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             mSaveColumnWidth = True
         Else
@@ -296,6 +297,13 @@ Public Class UserControlSoegIndCheck
             End If
         Next
         Return s.ToString
+    End Function
+
+    Private Shared Function NextFreeKey(ByVal lst As SortedList(Of DateTime, ArrayList), ByVal key As DateTime) As DateTime
+        While lst.ContainsKey(key)
+            key = key.AddTicks(1)
+        End While
+        Return key
     End Function
 
     Private Sub HentOgVisData()
@@ -362,9 +370,9 @@ Public Class UserControlSoegIndCheck
         reader = myC.ExecuteReader()
         While reader.Read
             dat = InData.ParseIndChk(reader, mainInt)
-            If tbKortnr.Text.Length > 0 AndAlso Not dat.kortnr Like tbKortnr.Text Then dat = Nothing
+            If dat IsNot Nothing AndAlso tbKortnr.Text.Length > 0 AndAlso Not dat.kortnr Like tbKortnr.Text Then dat = Nothing
             If dat IsNot Nothing Then
-                indDat(dat.indTid) = dat.ref
+                indDat.Add(NextFreeKey(indDat, dat.indTid), dat.ref)
                 If dat.processed Then indchks.Add(dat.id, dat)
             End If
         End While
@@ -429,7 +437,7 @@ Public Class UserControlSoegIndCheck
                     lstRow.Add(sbs.rabatKode)
                     lstRow.Add(mainInt.RabatkodeTxt(sbs.rabatType))
                 End If
-                indDat.Add(sbs.inTime, lstRow)
+                indDat.Add(NextFreeKey(indDat, sbs.inTime), lstRow)
             Next
         End If
         Dim indColl As New ArrayList
@@ -546,9 +554,9 @@ Public Class UserControlSoegIndCheck
 
         If mainInt.RegNrWithInchk Then
             If mainInt.multiTakst Then
-                regnr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(3).Text.ToString, String)
-                takst = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(4).Text.ToString, String)
-                kortNr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(5).Text.ToString, String)
+                regnr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(2).Text.ToString, String)
+                takst = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(3).Text.ToString, String)
+                kortNr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(4).Text.ToString, String)
             Else
                 regnr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(2).Text.ToString, String)
                 kortNr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(3).Text.ToString, String)
@@ -569,7 +577,7 @@ Public Class UserControlSoegIndCheck
     End Sub
 
     Private Sub mPrintKvit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        If Me.ListViewSoegIndchk.SelectedItems.Count = 0 OrElse Me.ListViewSoegIndchk.SelectedItems(0).SubItems(4).Text.ToUpper = "INDE" Then Exit Sub
+        If Me.ListViewSoegIndchk.SelectedItems.Count = 0 OrElse Me.ListViewSoegIndchk.SelectedItems(0).SubItems(4 + If(mainInt.RegNrWithInchk, 1, 0) + If(mainInt.multiTakst, 1, 0)).Text.ToUpper = "INDE" OrElse Not IsNumeric(Me.ListViewSoegIndchk.SelectedItems(0).SubItems(1).Text) Then Exit Sub
 
         'Create assignment between Kvittering and selected Indchecking
         Dim pD As PrintKvitteringData
