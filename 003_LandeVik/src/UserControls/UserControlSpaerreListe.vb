@@ -47,7 +47,7 @@ Public Class UserControlSpaerreliste
             End If
         End If
 
-
+        MyBase.OnVisibleChanged(e)
     End Sub
 
     Private Sub PictureClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxClose.Click
@@ -82,13 +82,13 @@ Public Class UserControlSpaerreliste
                     End If
                 End While
             Catch ex As Exception
-                ' do nothing
+                MessageBox.Show(ex.Message)
             Finally
                 rdr.Close()
             End Try
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
         LabelCount.Text = ListViewSpaerreliste.Items.Count.ToString
@@ -124,6 +124,7 @@ Public Class UserControlSpaerreliste
             Dim rdr As SqlDataReader
 
             Dim exist As Boolean
+            Dim listLoaded As Boolean = cardList IsNot Nothing
 
             Dim cmdInsertIntoCard As New SqlCommand With {
                 .Connection = sFact.DBConnection
@@ -131,9 +132,9 @@ Public Class UserControlSpaerreliste
 
             For Each spk As SpaerretKort In frm.newCards.Values
                 exist = False
-                ' The database lookup runs only while cardList is Nothing, that is before the list
-                ' has been loaded.
-                If (cardList Is Nothing) Then
+                ' The database lookup runs only when cardList was Nothing on entry, that is before
+                ' the list has been loaded.
+                If (Not listLoaded) Then
                     Dim arr As ArrayList = Nothing
                     rdr = sFact.OpenDataReader(spk.SelectStr1, arr)
                     If (Not rdr Is Nothing) Then
