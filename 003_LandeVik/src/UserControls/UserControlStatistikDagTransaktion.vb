@@ -36,6 +36,7 @@ Public Class UserControlStatistikDagTransaktion
     End Sub
 
     Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             ' Widths are saved on hide only after the control has been visible once. This avoids
             ' storing the widths of a list that was never shown.
@@ -358,7 +359,11 @@ Public Class UserControlStatistikDagTransaktion
                 Show.Add(cardAmount \ 100)
             End If
             If sGebyr Then
-                Show.Add((gebyrAmount \ 100).ToString + "," + (gebyrAmount Mod 100).ToString("D2"))
+                If shOre Then
+                    Show.Add((gebyrAmount \ 100).ToString + "," + (gebyrAmount Mod 100).ToString("D2"))
+                Else
+                    Show.Add(gebyrAmount \ 100)
+                End If
 
             End If
             If sManCard Then
