@@ -27,6 +27,7 @@ Public Class UserControlStatistikKortType
     End Sub
 
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Visible Then
             mSaveColumnWidth = True
         Else
@@ -74,11 +75,11 @@ Public Class UserControlStatistikKortType
     Private Function GetDateWhr() As String
         Dim s As New StringBuilder
         With s
-            .Append("(TransactionTimeStampDT BETWEEN ")
-            ' Style 105 reads dd-mm-yyyy, matching the format string. BETWEEN includes both ends.
+            .Append("(TransactionTimeStampDT >= ")
+            ' Style 105 reads dd-mm-yyyy, matching the format string. The end bound covers the whole chosen minute.
             .Append("CONVERT(DATETIME, '" & DateTimePickerFraDato.Value.ToString("dd-MM-yyyy") & " " & SafeTime(ComboBoxFraTid.Text, "00:00") & "', 105) ")
-            .Append("AND ")
-            .Append("CONVERT(DATETIME, '" & DateTimePickerTilDato.Value.ToString("dd-MM-yyyy") & " " & SafeTime(ComboBoxTilTid.Text, "23:59") & "', 105)) ")
+            .Append("AND TransactionTimeStampDT < ")
+            .Append("DATEADD(MINUTE, 1, CONVERT(DATETIME, '" & DateTimePickerTilDato.Value.ToString("dd-MM-yyyy") & " " & SafeTime(ComboBoxTilTid.Text, "23:59") & "', 105))) ")
         End With
         Return s.ToString
     End Function
@@ -288,7 +289,7 @@ Public Class UserControlStatistikKortType
                 If shAmPart Then
                     ' Amounts are in øre, so 12345 shows as "123,45". Without the øre part it
                     ' shows as "123", truncated rather than rounded.
-                    s = (d \ 100).ToString & "," & (d Mod 100).ToString("0#")
+                    s = If(d < 0, "-", "") & (Math.Abs(d) \ 100).ToString & "," & (Math.Abs(d) Mod 100).ToString("0#")
                 Else
                     s = (d \ 100).ToString
                 End If
