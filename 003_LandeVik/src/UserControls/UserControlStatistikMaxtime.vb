@@ -382,6 +382,7 @@ Public Class UserControlStatistikMaxtime
             Dim startT As Long = New TimeSpan(start.Ticks).TotalSeconds
             Dim slutT As Long = New TimeSpan(slut.Ticks).TotalSeconds
             Dim rest As Long = slut.Subtract(start).TotalSeconds
+            If max Is Nothing Then Return 0
             Dim antal As Long = rest \ max.tid
             Dim restAntal As Long = antal * max.tid
             Dim maxCPris As Long = max.pris * antal
@@ -445,6 +446,7 @@ Public Class UserControlStatistikMaxtime
     ''' Column widths are saved only on hide, and only after the panel has been shown once.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             mSaveColumnWidth = True 'aktiverer klassen
         Else
@@ -586,17 +588,23 @@ Public Class UserControlStatistikMaxtime
         Dim oRead As SqlDataReader = Nothing
         oRead = SolBase.GetInstance.OpenDataReader(Data.selectIndData(tid1, tid2, devStr, aktKodeI), Nothing)
         If Not oRead Is Nothing Then
-            While oRead.Read
-                Dim d As Data = Data.ParseIndcheck(oRead)
-                If mShowAktKodeMaxAmount Then
-                    d.maxAmout = calc.Pris(d.indTid, d.maxTid)
-                End If
-                ' On a duplicate key, dl keeps the last row while indData keeps every row.
-                ' Settlements are merged only into the row held in dl.
-                dl.Item(d.Key) = d
-                indData.Add(d)
-            End While
-            oRead.Close()
+            Try
+                While oRead.Read
+                    Dim d As Data = Data.ParseIndcheck(oRead)
+                    If mShowAktKodeMaxAmount AndAlso d.maxTid.Ticks > 0 Then
+                        d.maxAmout = calc.Pris(d.indTid, d.maxTid)
+                    End If
+                    ' On a duplicate key, dl keeps the last row while indData keeps every row.
+                    ' Settlements are merged only into the row held in dl.
+                    dl.Item(d.Key) = d
+                    indData.Add(d)
+                End While
+            Catch
+                Cursor = Cursors.Default
+                Throw
+            Finally
+                oRead.Close()
+            End Try
         End If
 
         If dl.Count > 0 Then
@@ -774,6 +782,7 @@ Public Class UserControlStatistikMaxtime
                     MessageBox.Show(Me, TextBoxFind.Text & " findes ikke i " & ComboBoxFelt.Text & ".", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 End If
             Catch ex As Exception
+                MessageBox.Show(Me, ex.Message, "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             End Try
         End If
     End Sub
