@@ -21,6 +21,10 @@ Public Class UserControlStatistikTidsinterval
     ''' </summary>
     Private mNewSelection As Boolean
     ''' <summary>
+    ''' Set while ButtonUpdate_Click is loading data.
+    ''' </summary>
+    Private mUpdating As Boolean
+    ''' <summary>
     ''' The key under which column widths are stored.
     ''' </summary>
     Private mUserControlName As String = "USERCONTROLSTATISTIKTIDSINTERVAL"
@@ -427,6 +431,7 @@ Public Class UserControlStatistikTidsinterval
     ''' least once. Once set, the flag is never cleared.
     ''' </summary>
     Protected Overloads Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             mSaveColumnWidth = True
         Else
@@ -498,6 +503,9 @@ Public Class UserControlStatistikTidsinterval
     Private Sub ButtonUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonUpdate.Click
         Dim mDeviceID As UserControlCheckedListBoxAutomater.SelectedDeviceID
         Dim alSelected As New List(Of UserControlCheckedListBoxAutomater.SelectedDeviceID)
+        If mUpdating Then
+            Exit Sub
+        End If
         LabelCount.Text = 0
 
         Cursor = Cursors.WaitCursor
@@ -508,6 +516,7 @@ Public Class UserControlStatistikTidsinterval
             Exit Sub
         End If
 
+        mUpdating = True
         ' The label strings become the first column of each row. The boundaries themselves are set
         ' only in InsertIntoMin1 and InsertIntoMin2.
         mMin0_60 = New Linie("  0 -  60")
@@ -598,6 +607,8 @@ Public Class UserControlStatistikTidsinterval
                 Coins()
                 newPostPayment()
                 newPostPaymentTid()
+                HentMobilePay()
+                HentSwippPay()
             Case ShowType.standard
                 Coins()
                 Select Case mShowtype
@@ -612,6 +623,7 @@ Public Class UserControlStatistikTidsinterval
 
         HentOgVisData()
         mNewSelection = False
+        mUpdating = False
         Cursor = Cursors.Default
     End Sub
 
@@ -1691,17 +1703,15 @@ Public Class UserControlStatistikTidsinterval
         rAL.Add(pLinie.TidAntal.AntalCard)
         rAL.Add(FormatAmount(pLinie.TidAntal.AvgAmountCard))
         rAL.Add(pLinie.TidAntal.AvgTidCard)
-        If Me.mShowtype = 0 Then
-            If mainInt.hasMobilPay Then
-                rAL.Add(pLinie.TidAntal.AntalMobilP)
-                rAL.Add(FormatAmount(pLinie.TidAntal.AvgAmountMobilP))
-                rAL.Add(pLinie.TidAntal.AvgTidMobilP)
-            End If
-            If mainInt.hasSwipp Then
-                rAL.Add(pLinie.TidAntal.AntalSwipp)
-                rAL.Add(FormatAmount(pLinie.TidAntal.AvgAmountSwipp))
-                rAL.Add(pLinie.TidAntal.AvgTidSwipp)
-            End If
+        If mainInt.hasMobilPay Then
+            rAL.Add(pLinie.TidAntal.AntalMobilP)
+            rAL.Add(FormatAmount(pLinie.TidAntal.AvgAmountMobilP))
+            rAL.Add(pLinie.TidAntal.AvgTidMobilP)
+        End If
+        If mainInt.hasSwipp Then
+            rAL.Add(pLinie.TidAntal.AntalSwipp)
+            rAL.Add(FormatAmount(pLinie.TidAntal.AvgAmountSwipp))
+            rAL.Add(pLinie.TidAntal.AvgTidSwipp)
         End If
         rAL.Add(pLinie.TidAntal.AntalTotal)
         rAL.Add(FormatAmount(pLinie.TidAntal.AvgAmountTotal))
@@ -1771,9 +1781,9 @@ Public Class UserControlStatistikTidsinterval
         ProgressBar1.Visible = False
     End Sub
     ''' <summary>
-    ''' DoEvents processes queued input while the data loops are still running. A click on Opdater
-    ''' or on the average box can therefore run here, in the middle of an update, and touch the same
-    ''' lines.
+    ''' DoEvents processes queued input while the data loops are still running. A click on the
+    ''' average box can therefore run here, in the middle of an update, and read the same lines. A
+    ''' click on Opdater is ignored until the running update ends.
     ''' </summary>
     Private Sub UpdateProgressBar()
         mProgressBarValue += 1
