@@ -56,6 +56,7 @@ Public Class UserControlStatistikVareSimple
                 [Global].SaveColumnWidth(mUserControlName, ListViewVareSimple)
             End If
         End If
+        MyBase.OnVisibleChanged(e)
 
     End Sub
 
@@ -66,14 +67,14 @@ Public Class UserControlStatistikVareSimple
 
     Public Function StatistikName() As String Implements MainUserinterfaceDynamic.StatistikName
         Dim dataBase As SolBase = SolBase.GetInstance
-        Dim reader As SqlDataReader = dataBase.OpenDataReader(ParamHeader.SelectStr(), Nothing)
+        Dim reader As SqlDataReader = dataBase.OpenDataReader(ParamHeader.SelectStrName(), Nothing)
         Dim sqlStr As String = "VareStatistik"
         If reader Is Nothing Then Return sqlStr
 
         Try
             If reader.Read Then
-                ' ParamHeader.ID holds the Param column. Rows come in table ID order, so this
-                ' takes the row with the lowest table ID, whatever its Param.
+                ' ParamHeader.ID holds the Param column. The query returns only the Param -1
+                ' row with the lowest table ID.
                 Dim header As ParamHeader = ParamHeader.Parse(reader)
                 sqlStr += " - " + header.text
             End If
@@ -99,6 +100,7 @@ Public Class UserControlStatistikVareSimple
         Dim reader As SqlDataReader = dataBase.OpenDataReader(ParamHeader.SelectStr(), Nothing)
 
         udeValues = False
+        billetType = False
         If Not reader Is Nothing Then
             Try
 
@@ -264,7 +266,10 @@ Public Class UserControlStatistikVareSimple
                 End If
                 For Each head As ParamHeader In paramHeadersSort.Values
                     If head.paramValueList Is Nothing Then
-                        line.Add(head.DoFormat(data.Param(head.ID)))
+                        While line.Count <= head.column
+                            line.Add("")
+                        End While
+                        line(head.column) = head.DoFormat(data.Param(head.ID))
                     Else
                         ' The row's parameter value is looked up among the listed values by the
                         ' same "0000" key. The matching value's column gets 1 and the others stay
@@ -314,7 +319,7 @@ Public Class UserControlStatistikVareSimple
                                 ar.Add(lsis)
                             End If
                         Case 2
-                            If fsuds1.Amount >= 0 Then
+                            If fsuds1.Amount > 0 Then
                                 Dim pd As New ArrayList
                                 pd.Add("Ialt")
                                 pd.Add(fsuds1.Amount)
@@ -500,9 +505,9 @@ Public Class UserControlStatistikVareSimple
                 Do While reader.Read
                     Dim data As ParamData = ParamData.Parse(reader)
                     If data.sortID > 0 Then
-                        ' If a row's key is already present, SortedList.Add throws. The Catch
-                        ' below then ends this query's loop, so its later rows are not added.
-                        alLines.Add(data.Key, data)
+                        ' If a row's key is already present, AddLine stores it under a numbered
+                        ' variant of the key, so every row is kept.
+                        AddLine(alLines, data)
                     End If
                 Loop
             Catch ex As Exception
@@ -521,7 +526,7 @@ Public Class UserControlStatistikVareSimple
                 Do While reader.Read
                     Dim data As ParamData = ParamData.Parse(reader)
                     If data.sortID > 0 Then
-                        alLines.Add(data.Key, data)
+                        AddLine(alLines, data)
                     End If
 
                 Loop
@@ -540,7 +545,7 @@ Public Class UserControlStatistikVareSimple
                 Do While reader.Read
                     Dim data As ParamData = ParamData.Parse(reader)
                     If data.sortID > 0 Then
-                        alLines.Add(data.Key, data)
+                        AddLine(alLines, data)
                     End If
                 Loop
             Catch ex As Exception
@@ -553,6 +558,16 @@ Public Class UserControlStatistikVareSimple
 
 
     End Function
+
+    Private Shared Sub AddLine(ByVal alLines As SortedList, ByVal data As ParamData)
+        Dim k As String = data.Key
+        Dim n As Integer = 0
+        Do While alLines.ContainsKey(k)
+            n += 1
+            k = data.Key & "-" & n.ToString("000")
+        Loop
+        alLines.Add(k, data)
+    End Sub
 
     Private Sub ButtonUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
