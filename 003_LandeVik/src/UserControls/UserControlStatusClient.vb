@@ -43,6 +43,7 @@ Public Class UserControlStatusClient
     ''' Column widths are saved only on hiding after the control has been shown at least once.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible = True Then
             mSaveColumnWidth = True
         Else
