@@ -32,6 +32,7 @@ Public Class UserControlStatusCoins
     ''' Widths are saved only when the control is hidden after it has been shown at least once.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             mSaveColumnWidth = True
         Else
