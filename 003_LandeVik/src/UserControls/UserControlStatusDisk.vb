@@ -59,6 +59,7 @@ Public Class UserControlStatusDisk
                 [global].SaveColumnWidth(mUserControlName, ListViewStatusDisk)
             End If
         End If
+        MyBase.OnVisibleChanged(e)
     End Sub
 
     Private Sub PictureClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBoxClose.Click
