@@ -41,6 +41,7 @@ Public Class UserControlSydalorEvent
                 [Global].SaveColumnWidth(mUserControlName, Me.ListViewAlarmStatistik)
             End If
         End If
+        MyBase.OnVisibleChanged(e)
     End Sub
 
     Private Sub PictureBoxClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBoxClose.Click
@@ -55,7 +56,12 @@ Public Class UserControlSydalorEvent
     End Sub
 
     Private Sub ButtonOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
-        Call HentOgVisData()
+        Me.ButtonOK.Enabled = False
+        Try
+            Call HentOgVisData()
+        Finally
+            Me.ButtonOK.Enabled = True
+        End Try
     End Sub
 
     Private Sub HentOgVisData()
@@ -259,7 +265,7 @@ Public Class UserControlSydalorEvent
                     MessageBox.Show(Me, Me.TextBoxFind.Text & " findes ikke i " & Me.ComboBoxFelt.Text & ".", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(Me, ex.Message, "Fejl", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             End Try
         End If
 
