@@ -42,6 +42,7 @@ Public Class UserControlTrafikInformationStatistik
 				Call SaveColumnWidth(mUserControlName, ListViewCountTraffic)
 			End If
 		End If
+		MyBase.OnVisibleChanged(e)
 	End Sub
 
 	Private Sub PictureBoxClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBoxClose.Click
