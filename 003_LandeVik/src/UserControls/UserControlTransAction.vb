@@ -459,17 +459,21 @@ Public Class UserControlTransAction
             End With
             Dim listitem As New MyListView.ListViewItemStruct(alrow, mSubColor, "")
             mALRowsToListView.Add(listitem)
-            ' The total adds the raw Amount whatever withPart says. The text box below always
-            ' divides it by 100, while the Ialt row divides only if at least one row had withPart.
+            ' The total adds the raw Amount whatever withPart says. The text box below and the
+            ' Ialt row divide it by 100 only if at least one row had withPart.
             totalAmount += deviceIDAndAmount.Amount
             totalCount += deviceIDAndAmount.Count
             progressValue += 1
             ProgressBar1.Value = progressValue
         Next
-        If mainInt.OreInAmount Then
-            TextBoxAmountTotal.Text = (totalAmount \ 100).ToString & "," & (totalAmount Mod 100).ToString.PadLeft(2, "0"c)
+        If withPart Then
+            If mainInt.OreInAmount Then
+                TextBoxAmountTotal.Text = (totalAmount \ 100).ToString & "," & (totalAmount Mod 100).ToString.PadLeft(2, "0"c)
+            Else
+                TextBoxAmountTotal.Text = (totalAmount \ 100).ToString
+            End If
         Else
-            TextBoxAmountTotal.Text = (totalAmount \ 100).ToString
+            TextBoxAmountTotal.Text = totalAmount.ToString
         End If
 
         alrow = New ArrayList
@@ -865,6 +869,7 @@ Public Class UserControlTransAction
                 SaveColumnWidth(mUserControlName, ListViewTransAction)
             End If
         End If
+        MyBase.OnVisibleChanged(e)
     End Sub
 
 #End Region
