@@ -64,7 +64,7 @@ Public Class FormAddToSpaerreList
     Dim sql As String = CardFirmData.SelectStr()
     Dim cmd As SqlCommand = New SqlCommand(sql, conn)
 
-    ' If loading fails, prefixes stays empty or partial and cards are then filed as UNKNOWN.
+    ' If loading fails, the user is told, and cards whose prefix is missing are filed as UNKNOWN.
     Try
       conn.Open()
       Dim reader As SqlDataReader = cmd.ExecuteReader()
@@ -75,11 +75,14 @@ Public Class FormAddToSpaerreList
             prefixes.Add(data)
           End If
         End While
-      Catch
       Finally
         reader.Close()
       End Try
-    Catch
+    Catch ex As Exception
+      MessageBox.Show(Me, "Kortpræfikserne kunne ikke hentes, så kort kan blive gemt som UNKNOWN." & Environment.NewLine & ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+    Finally
+      cmd.Dispose()
+      conn.Dispose()
     End Try
   End Sub
 
