@@ -290,8 +290,9 @@ Public Class FormGratisDage
     End Sub
 
     Private Sub ButtonNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonNew.Click
-        Dim frmNewFreeDay As New FormNewFreeDay(Me.mVIEWDatabaseAdgang)
-        frmNewFreeDay.ShowDialog()
+        Using frmNewFreeDay As New FormNewFreeDay(Me.mVIEWDatabaseAdgang)
+            frmNewFreeDay.ShowDialog()
+        End Using
     End Sub
 
 End Class
