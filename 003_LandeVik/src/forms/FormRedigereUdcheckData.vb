@@ -101,6 +101,7 @@ Public Class FormRedigereUdcheckData
         ' When the device list cannot be read, the fields stay empty.
         If (data.Read = False) Then
             data = Nothing
+            ButtonGem.Enabled = False
         Else
             TextBoxGrp.Text = data.groupID.ToString
             TextBoxNr.Text = data.runNbr.ToString
@@ -178,14 +179,17 @@ Public Class FormRedigereUdcheckData
             If amount <> data.amount100 Then
                 save = True
             End If
-            If outDevice.ID <> data.outDevice Then
+            If outDevice IsNot Nothing AndAlso outDevice.ID <> data.outDevice Then
                 save = True
             End If
             If save Then
                 data.outTime = udTid
                 data.amount100 = amount
-                data.outDevice = outDevice.ID
-                data.Save()
+                If outDevice IsNot Nothing Then data.outDevice = outDevice.ID
+                If Not data.Save() Then
+                    MessageBox.Show(Me, "Data kunne ikke gemmes", "Fejl", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End If
             End If
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
