@@ -65,10 +65,10 @@ Partial Class usrTreeView
         Me.oTv.DbHostName = Nothing
         Me.oTv.DbPassword = Nothing
         Me.oTv.DbUserName = Nothing
-        Me.oTv.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.oTv.ImageList = Me.oImages
         Me.oTv.Anchor = (((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right))
+        Me.oTv.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.oTv.ImageList = Me.oImages
         Me.oTv.Location = New System.Drawing.Point(0, 0)
         Me.oTv.Name = "oTv"
         Me.oTv.SelectedImageIndex = 2
