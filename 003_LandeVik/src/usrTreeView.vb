@@ -55,6 +55,7 @@ Public Class usrTreeView
     Private Sub CalcHeight()
         ' At least one top-level node is needed here. Only the first root and its expanded
         ' descendants are measured.
+        If oTv.Nodes.Count = 0 Then Return
         Dim tnRoot As TreeNode = oTv.Nodes.Item(0)
         Dim nNodes As Integer = CountNodes(tnRoot)
 
@@ -283,7 +284,7 @@ Public Class usrTreeView
             g_bState_NodesPresent = True
             g_bState_NodeSelected = True
 
-        Else
+        ElseIf addnode Then
             ' With no selection, a node is created only when the tree is empty. It becomes the
             ' root and gets the root icons whatever type was chosen, though ItemType keeps the
             ' chosen type.
@@ -374,25 +375,11 @@ Public Class usrTreeView
                 Dim oldParent As TreeNoteInterface = m_tnSource.Parent
 
                 Dim tn As New TreeNoteInterface
-                ' Clone copies the TreeNode part, and the custom fields below are then copied one
-                ' by one. A new field on TreeNoteInterface must be added to this list as well to
-                ' be carried across a move.
+                ' Clone copies the TreeNode part, and CopyNodeFields then copies the custom fields
+                ' one by one, for the node and each descendant. A new field on TreeNoteInterface
+                ' must be added there as well to be carried across a move.
                 tn = DirectCast(m_tnSource.Clone(), TreeNoteInterface)
-                tn.ID = m_tnSource.ID
-
-                tn.Device_ID = m_tnSource.Device_ID
-                tn.IconPath = m_tnSource.IconPath
-
-                tn.ImageCordX = m_tnSource.ImageCordX
-                tn.ImageCordY = m_tnSource.ImageCordY
-                tn.ImagePath = m_tnSource.ImagePath
-                tn.ItemType = m_tnSource.ItemType
-
-                tn.ShortName = m_tnSource.ShortName
-                tn.Comment = m_tnSource.Comment
-                tn.Active = m_tnSource.Active
-                tn.CreateDate = m_tnSource.CreateDate
-                tn.UpdateTimeStamp = m_tnSource.UpdateTimeStamp
+                CopyNodeFields(m_tnSource, tn)
 
                 tnTarget.Nodes.Add(tn)
                 tnTarget.ExpandAll()
@@ -406,6 +393,24 @@ Public Class usrTreeView
                 MsgBox("The dragged item cannot be dropped here becausedoing so will create a circular reference.", MsgBoxStyle.Exclamation, g_myAppConsts.MsgCaption)
             End If
         End If
+    End Sub
+
+    Private Sub CopyNodeFields(ByVal source As TreeNoteInterface, ByVal target As TreeNoteInterface)
+        target.ID = source.ID
+        target.Device_ID = source.Device_ID
+        target.IconPath = source.IconPath
+        target.ImageCordX = source.ImageCordX
+        target.ImageCordY = source.ImageCordY
+        target.ImagePath = source.ImagePath
+        target.ItemType = source.ItemType
+        target.ShortName = source.ShortName
+        target.Comment = source.Comment
+        target.Active = source.Active
+        target.CreateDate = source.CreateDate
+        target.UpdateTimeStamp = source.UpdateTimeStamp
+        For i As Integer = 0 To source.Nodes.Count - 1
+            CopyNodeFields(DirectCast(source.Nodes(i), TreeNoteInterface), DirectCast(target.Nodes(i), TreeNoteInterface))
+        Next
     End Sub
 
     Public Sub oTv_ItemDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles oTv.ItemDrag
@@ -494,6 +499,7 @@ Public Class usrTreeView
                         If MsgBox("Text length for a single item may not exceed" & ControlChars.CrLf & "Do you want to trim the item to 50 characters?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, g_myAppConsts.MsgCaption) = MsgBoxResult.Yes Then
                             prompt = prompt.Substring(0, 50)
                             selectedtn.Text = prompt
+                            selectedtn.ShortName = prompt
                             If mNodeClickedFromElseWhere IsNot Nothing And mNiveauImage IsNot Nothing Then
                                 mNiveauImage.ShortText = prompt
                             End If
