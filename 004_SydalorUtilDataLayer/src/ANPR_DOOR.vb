@@ -114,6 +114,7 @@ Public Class ANPR_door
                 kodes.Add(k)
             Loop
         Catch ex As Exception
+            Throw
         Finally
             If re IsNot Nothing Then re.Close()
         End Try
