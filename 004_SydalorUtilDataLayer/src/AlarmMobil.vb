@@ -199,7 +199,7 @@ Public Class AlarmMobil
                 month = vValue.Month.ToString
                 day = vValue.Day.ToString
                 milliSec = vValue.Millisecond.ToString
-                timeString = vValue.ToLongTimeString
+                timeString = CDate(vValue).ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
                 month = IIf(month.Length < 2, "0" & month, month)
                 day = IIf(day.Length < 2, "0" & day, day)
                 Select Case milliSec.Length
@@ -213,7 +213,7 @@ Public Class AlarmMobil
                         strValue = ""
                 End Select
                 strValue = strValue & milliSec
-                nadoString = year & " - " & month & " - " & day
+                nadoString = year & "-" & month & "-" & day
                 If timeString.Length <> 8 Then
                     timeString = "00:00:00.000"
                 Else
