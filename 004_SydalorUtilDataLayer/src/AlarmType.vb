@@ -223,7 +223,7 @@ Public Class AlarmType
                 Dim dDay As String = vValue.Day().ToString
                 Dim sDay As String = IIf(dDay.Length < 2, "0" & dDay, dDay)
                 Dim dMilli As String = vValue.Millisecond.ToString
-                Dim ti As String = vValue.ToLongTimeString
+                Dim ti As String = CDate(vValue).ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
                 Select Case dMilli.Length
                     Case 0
                         sTime &= "000"
@@ -236,7 +236,7 @@ Public Class AlarmType
                         sTime &= ""
                 End Select
                 sTime &= dMilli
-                sdate = dYear & " - " & sMonth & " - " & sDay
+                sdate = dYear & "-" & sMonth & "-" & sDay
                 If ti.Length <> 8 Then
                     sTime = "00:00:00.000"
                 Else
