@@ -164,7 +164,7 @@ Public Class BrugerMenuPunktAdgang
 
             End While
         Catch ex As Exception
-
+            Throw
         Finally
             Try
                 If reader IsNot Nothing Then reader.Close()
