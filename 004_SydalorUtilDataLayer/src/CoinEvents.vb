@@ -165,7 +165,7 @@ Public Class CoinEvents
 
         sb.Append("(ClientTime BETWEEN  ")
         sb.Append("CONVERT(DATETIME, '" & pFromDate.ToString("dd-MM-yyyy") & " " & Replace(pFromTime, "'", "''") & ":00', 105) AND ")
-        sb.Append("CONVERT(DATETIME, '" & pToDate.ToString("dd-MM-yyyy") & " " & Replace(pToTime, "'", "''") & ":00', 105)) ")
+        sb.Append("CONVERT(DATETIME, '" & pToDate.ToString("dd-MM-yyyy") & " " & Replace(pToTime, "'", "''") & ":59', 105)) ")
 
         sb.Append("GROUP BY Device_ID ")
 
@@ -188,7 +188,7 @@ Public Class CoinEvents
             End While
 
         Catch ex As Exception
-
+            Throw
         Finally
             dr.Close()
 
