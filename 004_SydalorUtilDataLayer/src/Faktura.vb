@@ -403,7 +403,7 @@ Public Class Faktura
                     Dim sMonth As String = vValue.Month.ToString
                     Dim sDay As String = vValue.Day.ToString
                     Dim sMS As String = vValue.Millisecond.ToString
-                    Dim sLongTime As String = CType(vValue.ToLongTimeString, String)
+                    Dim sLongTime As String = CDate(vValue).ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
                     sLD = CType(IIf(sMonth.Length < 2, "0" & sMonth, sMonth), String)
                     sFD = CType(IIf(sDay.Length < 2, "0" & sDay, sDay), String)
                     Select Case sMS.Length
@@ -417,7 +417,7 @@ Public Class Faktura
                             sTimeStamp = ""
                     End Select
                     sTimeStamp = sTimeStamp & sMS
-                    sFD = sYear & " - " & sLD & " - " & sFD
+                    sFD = sYear & "-" & sLD & "-" & sFD
                     If sLongTime.Length <> 8 Then
                         sFT = "00:00:00.000"
                     Else
