@@ -89,10 +89,13 @@ Public Class Global_Command
             Return lClassList
         End If
 
-        While lDR.Read
-            lClassList.Add(GetByDr(lDR))
-        End While
-        lDR.Close()
+        Try
+            While lDR.Read
+                lClassList.Add(GetByDr(lDR))
+            End While
+        Finally
+            lDR.Close()
+        End Try
 
         Return lClassList
 
