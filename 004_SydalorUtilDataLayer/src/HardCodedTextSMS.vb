@@ -196,7 +196,7 @@ Public Class HardCodedTextSMS
                 lMonth = vValue.Month.ToString
                 lDay = vValue.Day.ToString
                 lMSec = vValue.Millisecond.ToString
-                lTime = vValue.ToLongTimeString
+                lTime = CDate(vValue).ToString("HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
 
                 lMonth = IIf(lMonth.Length < 2, "0" & lMonth, lMonth)
                 lDay = IIf(lDay.Length < 2, "0" & lDay, lDay)
@@ -212,7 +212,7 @@ Public Class HardCodedTextSMS
                 End Select
                 lTimeStamp &= lMSec
 
-                lDate = lYear & " - " & lMonth & " - " & lDay
+                lDate = lYear & "-" & lMonth & "-" & lDay
 
                 If lTime.Length <> 8 Then
                     lTime2 = "00:00:00.000"
