@@ -168,7 +168,7 @@ Public Class Holidays
                     Dim vMonth As String = vValue.Month.ToString
                     Dim vDay As String = vValue.Day.ToString
                     Dim vMilliseconds As String = vValue.Millisecond.ToString
-                    Dim vTimeOfDay As String = vValue.ToLongTimeString()
+                    Dim vTimeOfDay As String = CDate(vValue).ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
                     Dim vDateString As String
                     vMonth = IIf(vMonth.Length < 2, "0" & vMonth, vMonth)
                     vDay = IIf(vDay.Length < 2, "0" & vDay, vDay)
@@ -183,7 +183,7 @@ Public Class Holidays
                             blanks = ""
                     End Select
                     blanks &= vMilliseconds
-                    vDateString = vYear & " - " & vMonth & " - " & vDay
+                    vDateString = vYear & "-" & vMonth & "-" & vDay
                     Dim vTime As String
                     If vTimeOfDay.Length <> 8 Then
                         vTime = "00:00:00.000"
