@@ -173,6 +173,7 @@ Public Class Incheck
         Dim myData As Sydalor.Util.Data.SolBase = Sydalor.Util.Data.SolBase.GetInstance()
         Dim selStr As String = SelectStr() & " WHERE ID = " & pId
         Dim dr As SqlDataReader = myData.OpenDataReader(selStr, Nothing)
+        If dr Is Nothing Then Return Nothing
 
         ' Returns Nothing when no row has that ID.
         If Not dr.Read() Then
@@ -418,10 +419,13 @@ Public Class Incheck
             ' CardNbr joined by a comma, e.g. "A1" and "B2" give "A1,B2". Otherwise it is matched
             ' against CardNbr alone.
             If Not (dr Is Nothing) Then
-                If dr.Read() Then
-                    cList = dr.GetString(1)
-                End If
-                dr.Close()
+                Try
+                    If dr.Read() AndAlso Not dr.IsDBNull(1) Then
+                        cList = dr.GetString(1)
+                    End If
+                Finally
+                    dr.Close()
+                End Try
             End If
 
             If String.IsNullOrEmpty(cList) Then
