@@ -208,7 +208,7 @@ Public Class Kode_Enhed
         Dim nMonth As String = vValue.Month.ToString()
         Dim nDay As String = vValue.Day.ToString()
         Dim nMilliseconds As String = vValue.Millisecond.ToString()
-        Dim nLongTimeString As String = vValue.ToLongTimeString()
+        Dim nLongTimeString As String = CType(vValue, Date).ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
 
         nMonth = IIf(nMonth.Length < 2, "0" & nMonth, nMonth)
         nDay = IIf(nDay.Length < 2, "0" & nDay, nDay)
@@ -221,7 +221,7 @@ Public Class Kode_Enhed
         End Select
         nMsPadding = nMsPadding & nMilliseconds
 
-        Dim ndateString As String = nYear & " - " & nMonth & " - " & nDay
+        Dim ndateString As String = nYear & "-" & nMonth & "-" & nDay
         Dim ntimeString As String
 
         If nLongTimeString.Length <> 8 Then
@@ -285,8 +285,16 @@ Public Class Kode_Enhed
 	
 	Private Shared Function getVariableName(ByVal vVariable As Variable) As String
 		Select Case vVariable
+			Case Kode_Enhed.Variable.ID
+                Return "ID"
 			Case Kode_Enhed.Variable.kode
                 Return "kode"
+			Case Kode_Enhed.Variable.enhed
+                Return "enhed"
+			Case Kode_Enhed.Variable.CreateDate
+                Return "CreateDate"
+			Case Kode_Enhed.Variable.UpdateTimeStamp
+                Return "UpdateTimeStamp"
             Case Else
                 Return ""
 
