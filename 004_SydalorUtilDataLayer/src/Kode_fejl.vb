@@ -195,7 +195,7 @@ Public Class Kode_fejl
                     Dim vPkgMonth As String = vValue.Month.ToString
                     Dim vPkgDay As String = vValue.Day.ToString
                     Dim vPkgMilliSecs As String = vValue.Millisecond.ToString
-                    Dim vTimePart As String = vValue.ToLongTimeString
+                    Dim vTimePart As String = CDate(vValue).ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
 
                     vPkgMonth = IIf(vPkgMonth.Length < 2, "0" & vPkgMonth, vPkgMonth)
                     vPkgDay = IIf(vPkgDay.Length < 2, "0" & vPkgDay, vPkgDay)
@@ -211,7 +211,7 @@ Public Class Kode_fejl
                             vPkgDateTime = ""
                     End Select
                     vPkgDateTime = vPkgDateTime & vPkgMilliSecs
-                    Dim vPkgDate As String = vPkgYear & " - " & vPkgMonth & " - " & vPkgDay
+                    Dim vPkgDate As String = vPkgYear & "-" & vPkgMonth & "-" & vPkgDay
                     Dim vPkgTime As String
                     If vTimePart.Length <> 8 Then
                         vPkgTime = "00:00:00.000"
