@@ -169,6 +169,8 @@ Public Class MenuPunkt
                 liste.Add(GetByDr(dr))
             End While
         Catch ex As Exception
+        Finally
+            dr.Close()
         End Try
         Return liste
     End Function
@@ -202,7 +204,7 @@ Public Class MenuPunkt
             dr.Close()
             Return ""
         Else
-            Dim _HlpTekst As String = dr.GetString(0)
+            Dim _HlpTekst As String = If(dr.IsDBNull(0), "", dr.GetString(0))
             dr.Close()
             Return _HlpTekst
         End If
