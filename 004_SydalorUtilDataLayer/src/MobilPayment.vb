@@ -86,6 +86,7 @@ Public Class MobilPayment
             tmp.createDate_ = re.GetDateTime(9)
             tmp.updateTime_ = re.GetDateTime(10)
         Catch ex As Exception
+            Throw
 
         End Try
         Return tmp
@@ -126,6 +127,7 @@ Public Class MobilPayment
                     tmpData.Add(DIaA.DeviceID, DIaA)
                 Loop
             Catch ex As Exception
+                Throw
 
             Finally
                 ReaderMobil.Close()
@@ -164,6 +166,7 @@ Public Class MobilPayment
             ReaderMobil = SolBase.GetInstance().OpenDataReader(sqlStr.ToString())
         Catch ex As Exception
             ReaderMobil = Nothing
+            Throw
         End Try
         If ReaderMobil Is Nothing Then
         Else
