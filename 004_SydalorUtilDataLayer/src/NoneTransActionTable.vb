@@ -265,8 +265,7 @@ Public Class NoneTransActionTable
     Public Const KortFirmaCount As Integer = 4
     Public Shared Function HentFraId(ByVal pId As Long) As NoneTransActionTable
         Dim dr As SqlClient.SqlDataReader
-        dr = SolBase.GetInstance.OpenDataAdapter("SELECT " & _
-       "ID,CardFirm,DeviceID,CardNbr,TransactionTimeStamp,CardExpires,Track2,Amount,RunningNbr,PaymentType,pTid,CheckSum,ReturnText,ReturnCode,TransactionID,Processed,Original,Encrypted,CreateDate,UpdateTimeStamp FROM NoneTransActionTable WHERE ID = " & pId).SelectCommand.ExecuteReader()
+        dr = SolBase.GetInstance.OpenDataAdapter(SelectStr() & "WHERE ID = " & pId).SelectCommand.ExecuteReader()
 
         If Not dr.Read() Then
             dr.Close()
@@ -274,9 +273,11 @@ Public Class NoneTransActionTable
         End If
 
         Dim _NoneTransActionTable As New NoneTransActionTable
-        _NoneTransActionTable = NoneTransActionTable.GetByDr(dr)
-
-        dr.Close()
+        Try
+            _NoneTransActionTable = NoneTransActionTable.GetByDr(dr)
+        Finally
+            dr.Close()
+        End Try
         Return _NoneTransActionTable
 
     End Function
@@ -329,8 +330,10 @@ Public Class NoneTransActionTable
             End While
         Catch exp As Exception
             Console.WriteLine("NoneTransActionTable FillArray: " & exp.Message)
+            Throw
+        Finally
+            dr.Close()
         End Try
-        dr.Close()
 
         Return ra
     End Function
@@ -478,6 +481,7 @@ Public Class NoneTransActionTable
                 _sortedListDeviceIDAndAmount(_DeviceIDAndAmount.DeviceID) = _DeviceIDAndAmount
             Loop
         Catch ex As Exception
+            Throw
         Finally
             dr.Close()
         End Try
@@ -528,6 +532,7 @@ Public Class NoneTransActionTable
                 _sortedListDeviceIDAndAmount(_CardFirmAndAmount.CardFirm) = _CardFirmAndAmount
             Loop
         Catch ex As Exception
+            Throw
         Finally
             dr.Close()
         End Try
@@ -649,7 +654,7 @@ Public Class NoneTransActionTable
     End Function
     Public Shared Function HentCountGT1(ByVal pTime As Date) As List(Of NoneTransActionTableCount)
         Dim _r As New List(Of NoneTransActionTableCount)
-        Dim dr As SqlClient.SqlDataReader
+        Dim dr As SqlClient.SqlDataReader = Nothing
         Try
             dr = SolBase.GetInstance.OpenDataReader(NoneTransActionTableCount.Selstr(pTime), Nothing)
             If dr Is Nothing Then Return _r
@@ -661,7 +666,8 @@ Public Class NoneTransActionTable
 
             dr.Close()
         Catch ex As Exception
-
+            If dr IsNot Nothing Then dr.Close()
+            Throw
         End Try
 
         Return _r
