@@ -230,7 +230,7 @@ Public Class PARK_LEVEL
                 Dim sMonth As String = vValue.Month.ToString()
                 Dim sDay As String = vValue.Day.ToString()
                 Dim s_ms_ As String = vValue.Millisecond.ToString()
-                Dim now As String = vValue.ToLongTimeString
+                Dim now As String = CType(vValue, Date).ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
 
                 'Sikrer formatet bliver udfyldt korrekt
                 Dim sshMonth As String = CType(IIf(sMonth.Length < 2, "0" & sMonth, sMonth), String)
