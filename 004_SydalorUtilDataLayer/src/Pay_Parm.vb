@@ -513,7 +513,7 @@ Public Class Pay_Parm
 				Dim vMonth As String = vValue.Month.ToString
 				Dim vDay As String = vValue.Day.ToString
 				Dim vMilliSecond As String = vValue.Millisecond.ToString
-				Dim vTimeToLongString As String = vValue.ToLongTimeString
+				Dim vTimeToLongString As String = CDate(vValue).ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
 				
 				Dim myMonth As String  = IIf(vMonth.Length < 2, "0" & vMonth, vMonth)
 				Dim myDay As String    = IIf(vDay.Length < 2,   "0" & vDay,   vDay)
@@ -531,7 +531,7 @@ Public Class Pay_Parm
 				End select
 				
 				myTime += vMilliSecond
-				myDatePart = vYear & " - " & myMonth & " - " & myDay
+				myDatePart = vYear & "-" & myMonth & "-" & myDay
 				
 				Dim myTimePart As String
 				If (vTimeToLongString.Length <> 8) Then
