@@ -23,9 +23,9 @@ Public Class PostPayTransaction
         If inchk.Processed And inchk.Paytime.Ticks > 0 Then
             SQLstr = SQLstr & "TransactionTimeStampdt = convert(datetime,N'" & inchk.Paytime.ToString("dd-MM-yyyy HH:mm:ss") & "',105)"
         Else
-            SQLstr = SQLstr & "CardNbr = N'" & SqlText(inchk.CardNbr) & "' AND "
+            SQLstr = SQLstr & "CardNbr = N'" & SqlText(inchk.CardNbr) & "'"
             If inchk.TransactionTimeStampDT <> DateTime.MinValue Then
-                SQLstr = SQLstr & "TransactionTimeStampdt  >= convert(datetime,N'" & SqlText(inchk.TransactionTimeStampStr) & "',105)"
+                SQLstr = SQLstr & " AND TransactionTimeStampdt  >= convert(datetime,N'" & SqlText(inchk.TransactionTimeStampStr) & "',105)"
             End If
 
         End If
