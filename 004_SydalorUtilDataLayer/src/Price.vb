@@ -148,10 +148,13 @@ Public Class Price
     Public Shared Function HentAlle() As List(Of Price)
         Dim dr As SqlDataReader = SolBase.GetInstance().OpenDataAdapter(selStr).SelectCommand.ExecuteReader()
         Dim result As New List(Of DataLayer.Price)
-        While dr.Read()
-            result.Add(GetByDr(dr))
-        End While
-        dr.Close()
+        Try
+            While dr.Read()
+                result.Add(GetByDr(dr))
+            End While
+        Finally
+            dr.Close()
+        End Try
         Return result
     End Function
 
