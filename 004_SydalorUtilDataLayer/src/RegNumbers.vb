@@ -108,6 +108,9 @@ Public Class RegNumbers
     Public Shared Function RegnumberDatetime_a(ByVal devs As List(Of Long), ByVal startSlutT As String) As SortedList(Of String, RegNumbers)
 
         Dim wh As String
+        If devs.Count = 0 Then
+            Return New SortedList(Of String, RegNumbers)
+        End If
         If devs.Count > 1 Then
             wh = " deviceID in ( "
             Dim first As Boolean = True
@@ -132,11 +135,14 @@ Public Class RegNumbers
         Dim tmp As New SortedList(Of String, RegNumbers)
         Dim readerRegNum As SqlClient.SqlDataReader = SolBase.GetInstance.OpenDataReader(SelectStr(wh))
         If Not readerRegNum Is Nothing Then
-            Do While readerRegNum.Read
-                Dim rN As RegNumbers = Parse(readerRegNum)
-                tmp(rN.Key()) = rN
-            Loop
-            readerRegNum.Close()
+            Try
+                Do While readerRegNum.Read
+                    Dim rN As RegNumbers = Parse(readerRegNum)
+                    tmp(rN.Key()) = rN
+                Loop
+            Finally
+                readerRegNum.Close()
+            End Try
         End If
         Return tmp
     End Function
@@ -144,11 +150,14 @@ Public Class RegNumbers
         Dim tmp As New List(Of RegNumbers)
         Dim readerRegNum As SqlClient.SqlDataReader = SolBase.GetInstance().OpenDataReader(SelectStr(wh))
         If Not readerRegNum Is Nothing Then
-            Do While readerRegNum.Read
-                Dim rN As RegNumbers = Parse(readerRegNum)
-                tmp.Add(rN)
-            Loop
-            readerRegNum.Close()
+            Try
+                Do While readerRegNum.Read
+                    Dim rN As RegNumbers = Parse(readerRegNum)
+                    tmp.Add(rN)
+                Loop
+            Finally
+                readerRegNum.Close()
+            End Try
         End If
         Return tmp
     End Function
