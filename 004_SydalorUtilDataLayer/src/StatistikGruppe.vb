@@ -193,11 +193,14 @@ Public Class StatistikGruppe
         dr = SolBase.GetInstance.OpenDataReader(selstr, Nothing)
         If dr Is Nothing Then Return result
 
-        While dr.Read()
-            Dim o As StatistikGruppe = GetByDr(dr)
-            result.Add(o.Navn, o)
-        End While
-        dr.Close()
+        Try
+            While dr.Read()
+                Dim o As StatistikGruppe = GetByDr(dr)
+                result.Add(o.Navn, o)
+            End While
+        Finally
+            dr.Close()
+        End Try
         Return result
     End Function
 
