@@ -142,14 +142,17 @@ Public Class StatistikGruppeDevices
         Dim result As New SortedList(Of Long, StatistikGruppeDevices)
         Dim dr As SqlClient.SqlDataReader = SolBase.GetInstance.OpenDataReader(selstr, Nothing)
         If dr Is Nothing Then Return result
-        While dr.Read()
+        Try
+            While dr.Read()
 
-            Dim o As StatistikGruppeDevices = GetByDr(dr)
-            result.Add(o.Devices_ID, o)
-        End While
-        If (Not dr Is Nothing) Then
-            dr.Close()
-        End If
+                Dim o As StatistikGruppeDevices = GetByDr(dr)
+                result.Add(o.Devices_ID, o)
+            End While
+        Finally
+            If (Not dr Is Nothing) Then
+                dr.Close()
+            End If
+        End Try
 
         Return result
     End Function
