@@ -65,7 +65,7 @@ Public Class Excel___test
             Try
                 cmd.ExecuteNonQuery()
             Catch ex2 As Exception
-                conn = Nothing
+                cmd = Nothing
             End Try
         End Try
         If cmd Is Nothing Then
@@ -110,6 +110,9 @@ Public Class Excel___test
             Return False
         End If
         Dim cmd As OleDbCommand = CreateTable(conn, table, lView)
+        If cmd Is Nothing Then
+            Return False
+        End If
         Dim columnCount As Integer = lView.Columns.Count - 1
 
         ' Pos starts as an empty array and is resized to the row count before CopyTo fills it.
@@ -122,11 +125,14 @@ Public Class Excel___test
             lView.Items.CopyTo(Pos, 0)
         End If
 
-        For i As Integer = 0 To Pos.Length - 1
-            cmd.CommandText = Insert(cmd, table, Pos(i), columnCount)
-            cmd.ExecuteNonQuery()
-        Next
-        conn.Close()
+        Try
+            For i As Integer = 0 To Pos.Length - 1
+                cmd.CommandText = Insert(cmd, table, Pos(i), columnCount)
+                cmd.ExecuteNonQuery()
+            Next
+        Finally
+            conn.Close()
+        End Try
         Return True
     End Function
     ''' <summary>
@@ -143,6 +149,9 @@ Public Class Excel___test
             Return False
         End If
         Dim cmd As OleDbCommand = CreateTable(conn, table, lView)
+        If cmd Is Nothing Then
+            Return False
+        End If
 
         cmd.CommandText = "DELETE FROM " & table
         cmd.ExecuteNonQuery()
