@@ -146,6 +146,11 @@ Public Class IniFile
     ''' A missing name is ignored, and the file is rewritten only when something was removed.
     ''' </summary>
     Public Sub DelValue(ByVal param_Name As String)
+        param_Name = UCase(param_Name)
+        If Not (isInifileLoaded) Then
+            Me.ReadHashFromFile()
+            isInifileLoaded = True
+        End If
         param_Name = DeCrypt(param_Name)
         If IniHash.ContainsKey(param_Name) = True Then
             IniHash.Remove(param_Name)
@@ -274,7 +279,8 @@ Public Class IniFile
 
         If Left(vValue, 1) <> "#" And InStr(vValue, "=") <> 0 Then
             splitter = Split(vValue, CONSTDELIMITER, 2)
-            Dim key As String = CType(splitter(0), String).ToUpper
+            Dim key As String = CType(splitter(0), String)
+            If Not mCryptSetting Then key = key.ToUpper
 
             If (Not (vHasTable.ContainsKey(key))) Then
                 Try
@@ -318,14 +324,14 @@ Public Class IniFile
 
 
     ''' <summary>
-    ''' The whole file text goes through DeCrypt once before being split on CRLF. The empty element
+    ''' The whole file text is split on CRLF, and keys and values keep their stored form. The empty element
     ''' after the final CRLF has no "=" and is skipped by AddLine.
     ''' </summary>
     Private Sub ReadHashFromFile()
         If Not File.Exists(glbFilePath) Then Exit Sub
 
         Dim sReader As StreamReader = New StreamReader(glbFilePath, System.Text.Encoding.Default)
-        Dim dataArray() As String = Split(DeCrypt(sReader.ReadToEnd), vbCrLf)
+        Dim dataArray() As String = Split(sReader.ReadToEnd, vbCrLf)
         Dim counter As Integer
         For counter = 0 To UBound(dataArray)
             Me.AddLine(IniHash, dataArray(counter))
