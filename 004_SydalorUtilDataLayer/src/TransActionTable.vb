@@ -218,6 +218,8 @@ Public Class TransActionTable
            End While
        Catch ex As Exception
            Console.WriteLine("TransActionTable FillArray: " & ex.Message.ToString())
+           dr.Close()
+           Throw
        End Try
 
        dr.Close()
@@ -404,6 +406,7 @@ Public Class TransActionTable
                TransActionSumBydeviceID(TransAction.DeviceID) = TransAction
            End While
        Catch ex As Exception
+           Throw
        Finally
            dr.Close()
        End Try
@@ -437,6 +440,7 @@ Public Class TransActionTable
                TransActionCardFirmSum(TransAction.CardFirm) = TransAction
            End While
        Catch ex As Exception
+           Throw
        Finally
            dr.Close()
        End Try
@@ -633,6 +637,8 @@ Public Class TransActionTable
                    " FROM TransActionTable "
            If pWhere <> "" Then
                sqlStr &= "WHERE " + pWhere + " AND (ReturnCode = N'0') AND (Amount100 > 0)"
+           Else
+               sqlStr &= "WHERE (ReturnCode = N'0') AND (Amount100 > 0) "
            End If
            sqlStr &= "group by  dateadd(dd,0, DATEDIFF(dd, 0,TransactionTimeStampDT)),cardfirm order by  dateadd(dd,0, DATEDIFF(dd, 0,TransactionTimeStampDT)),cardfirm"
        Else
@@ -640,6 +646,8 @@ Public Class TransActionTable
                    " FROM TransActionTable "
            If pWhere <> "" Then
                sqlStr &= "WHERE " + pWhere + " AND (ReturnCode = N'0') AND (Amount100 > 0)"
+           Else
+               sqlStr &= "WHERE (ReturnCode = N'0') AND (Amount100 > 0) "
            End If
            sqlStr &= "GROUP BY CAST(SUBSTRING(TransactionTimeStamp, 1, 10) AS datetime), CardFirm ORDER BY CAST(SUBSTRING(TransactionTimeStamp, 1, 10) AS datetime), CardFirm"
        End If
