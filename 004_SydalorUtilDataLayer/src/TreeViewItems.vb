@@ -237,6 +237,7 @@ Public Class TreeViewItems
             If lDr Is Nothing Then Return lParentNames
             Dim lParentName As ParentName
 
+            Try
             While lDr.Read()
                 lParentName = Parse(lDr)
 
@@ -256,7 +257,9 @@ Public Class TreeViewItems
                 End If
             End While
 
-            lDr.Close()
+            Finally
+                lDr.Close()
+            End Try
 
             Return lParentNames
 
