@@ -236,7 +236,7 @@ Public Class VIEWBrugerMenuPunktAdgang
 				Dim vStrDato As String
 				Dim vStrTid As String
 
-				Dim vTime As String = CType(vValue, Date).ToLongTimeString
+				Dim vTime As String = CType(vValue, Date).ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
 
 				Dim vMonth As String = IIf(CType(vValue, Date).Month.ToString.Length < 2, "0" & CType(vValue, Date).Month.ToString, CType(vValue, Date).Month.ToString)
 				Dim vDay As String = IIf(CType(vValue, Date).Day.ToString.Length < 2, "0" & CType(vValue, Date).Day.ToString, CType(vValue, Date).Day.ToString)
@@ -254,9 +254,9 @@ Public Class VIEWBrugerMenuPunktAdgang
 				End Select
 				vMilli &= CType(vValue, Date).Millisecond.ToString
 
-				vStrDato = CType(vValue, Date).Year.ToString & " - " & vMonth & " - " & vDay
-				' The time is kept only when ToLongTimeString gives exactly 8 characters, such as
-				' "14:05:09". Other formats fall back to midnight.
+				vStrDato = CType(vValue, Date).Year.ToString & "-" & vMonth & "-" & vDay
+				' The time is formatted as exactly 8 characters in 24-hour form, such as
+				' "14:05:09". Any other length falls back to midnight.
 				If vTime.Length <> 8 Then
 					vStrTid = "00:00:00.000"
 				Else
