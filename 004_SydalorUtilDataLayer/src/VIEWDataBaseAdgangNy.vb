@@ -163,6 +163,7 @@ Public Class VIEWDataBaseAdgangNy : Inherits BasicData
             tDr = tSQL.OpenDataReader(tKlientHash)
         Catch ex As Exception
             tDr = Nothing
+            Throw
         End Try
         HentAlleByKlientHash = New SortedList(Of String, VIEWDataBaseAdgangNy)
         If tDr Is Nothing Then Return HentAlleByKlientHash
@@ -174,6 +175,7 @@ Public Class VIEWDataBaseAdgangNy : Inherits BasicData
             Loop
             tDr.Close()
         Catch ex As Exception
+            Throw
 
         End Try
 
