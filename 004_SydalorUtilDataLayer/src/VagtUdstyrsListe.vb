@@ -354,15 +354,17 @@ Public Class VagtUdstyrsListe
             "UpdateTimeStamp " & _
             "FROM VagtUdstyrsListe WHERE ID = " & pId
         Dim dr As SqlDataReader = SolBase.GetInstance().OpenDataReader(SqlToUse, Nothing)
-        ' No matching row returns Nothing. The reader is closed on this path too.
-        If Not dr.Read() Then
+        Try
+            ' No matching row returns Nothing. The reader is closed on this path too.
+            If Not dr.Read() Then
+                Return Nothing
+            End If
+            ' Only the first row is read; ID is expected to be unique.
+            Dim result As VagtUdstyrsListe = GetByDr(dr)
+            Return result
+        Finally
             dr.Close()
-            Return Nothing
-        End If
-        ' Only the first row is read; ID is expected to be unique.
-        Dim result As VagtUdstyrsListe = GetByDr(dr)
-        dr.Close()
-        Return result
+        End Try
     End Function
 
     ''' <summary>
@@ -548,13 +550,15 @@ Public Class VagtUdstyrsListe
         End If
         Dim ReturnList As New List(Of VagtUdstyrsListe)
         Dim dr As SqlDataReader = SolBase.GetInstance().OpenDataReader(SQLToUse, Nothing)
-
-        ' Each row goes through the same ordinal mapping as a single load.
-        Do While dr.Read()
-            Dim up As VagtUdstyrsListe = GetByDr(dr)
-            ReturnList.Add(up)
-        Loop
-        dr.Close()
+        Try
+            ' Each row goes through the same ordinal mapping as a single load.
+            Do While dr.Read()
+                Dim up As VagtUdstyrsListe = GetByDr(dr)
+                ReturnList.Add(up)
+            Loop
+        Finally
+            dr.Close()
+        End Try
         Return ReturnList
     End Function
 #End Region
