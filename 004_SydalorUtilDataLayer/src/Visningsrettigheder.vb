@@ -159,7 +159,7 @@ Public Class Visningsrettigheder
         Try
             tmp.SetData(tDr)
         Catch ex As Exception
-
+            tmp.Reset()
         End Try
         If (Not tDr Is Nothing) Then tDr.Close()
         Return tmp
