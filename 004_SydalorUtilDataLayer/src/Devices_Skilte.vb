@@ -215,7 +215,7 @@ Public Class Devices_Skilte
                     strMonth = vValue.Month.ToString
                     strDay = vValue.Day.ToString
                     strMilliSec = vValue.Millisecond.ToString
-                    Dim strTime As String = vValue.ToLongTimeString
+                    Dim strTime As String = CDate(vValue).ToString("HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
                     Dim strDate As String, strOK As String, strZero As String = ""
                     strMonth = IIf(strMonth.Length < 2, "0" & strMonth, strMonth)
                     strDay = IIf(strDay.Length < 2, "0" & strDay, strDay)
@@ -230,7 +230,7 @@ Public Class Devices_Skilte
                             strZero = ""
                     End Select
                     strMilliSec = strZero & strMilliSec
-                    strDate = strYear & " - " & strMonth & " - " & strDay
+                    strDate = strYear & "-" & strMonth & "-" & strDay
                     If strTime.Length <> 8 Then
                         strOK = "00:00:00.000"
                     Else
