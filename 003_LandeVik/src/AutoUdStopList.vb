@@ -24,7 +24,6 @@ Public Class AutoUdStopList
             i = reSel.Pop
             Console.WriteLine("RemoveInvalidItem remove [" + i.ToString() + "]=" + MyBase.Item(i).Dump())
             RemoveAt(i)
-            OnListChanged(New ListChangedEventArgs(ListChangedType.ItemDeleted, i))
         End While
     End Sub
 
