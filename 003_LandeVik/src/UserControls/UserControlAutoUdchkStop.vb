@@ -33,6 +33,7 @@ Public Class UserControlAutoUdchkStop
     End Sub
 
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
         End If
 

@@ -91,6 +91,7 @@ Public Class UserControlCheckud
     End Sub
 
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             mSaveColumnWidth = True
             ShowRegnr()

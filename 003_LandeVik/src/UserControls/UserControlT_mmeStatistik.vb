@@ -35,6 +35,7 @@ Public Class UserControlTømmeStatistik
     ''' saving widths from a list that was never displayed.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
+        MyBase.OnVisibleChanged(e)
         If Me.Visible Then
             mSaveColumnWidth = True
             Return

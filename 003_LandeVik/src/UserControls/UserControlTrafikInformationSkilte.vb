@@ -25,7 +25,7 @@ Public Class UserControlTrafikInformationSkilte
     End Sub
 
     Protected Overrides Sub OnVisibleChanged(e As EventArgs)
-
+        MyBase.OnVisibleChanged(e)
         If Visible = True Then
 
         Else
