@@ -15,7 +15,6 @@ Public Class BetalingTests
                  Koer("DELETE FROM Price WHERE GroupID = 1")
                  Koer("DELETE FROM Pris WHERE Group_ID = 1")
                  Koer("INSERT INTO Price (GroupID, DayOfWeek, FromHour, ToHour, Price) VALUES (1, N'Holiday', 0, 23, 40), (1, N'Monday', 0, 23, 12)")
-                 Koer("INSERT INTO Pris (Group_ID, Pris, Tid) VALUES (1, 12, 60)")
                  Koer("INSERT INTO Incheck (DeviceID, CardNbr, TransactionTimeStampDT, TransactionTimeStamp, RunningNbr, regnumber) " &
                       "VALUES (2, N'4571000000006160', CONVERT(DATETIME, '" & ind & "', 105), N'" & ind & "', N'6160', N'CD67890')")
                  main.ShowCheckOut(2, "6160", "CD67890", "1", ind, Nothing)
@@ -23,11 +22,21 @@ Public Class BetalingTests
 
                  udcheck.TextBoxDato.Text = soendag.AddDays(1).ToString("yyMMdd")
                  udcheck.TextBoxTid.Text = "0200"
+                 ' A group with price rules and no Pris row is priced too.
                  udcheck.ButtonTidOK.PerformClick()
+                 Assert.Equal("24", udcheck.lbPris.Text)
 
+                 Koer("INSERT INTO Pris (Group_ID, Pris, Tid) VALUES (1, 12, 60)")
+                 udcheck.ButtonTidOK.PerformClick()
                  Assert.Equal("24", udcheck.lbPris.Text)
                  Assert.Equal("2:00", udcheck.lbBetaltTid.Text)
+                 Assert.Equal("4:00", udcheck.lbTid.Text)
                  Assert.Equal("CD67890", udcheck.TextBoxRegnr.Text)
+
+                 ' A stay of more than a day counts its days into the hours.
+                 udcheck.TextBoxDato.Text = soendag.AddDays(2).ToString("yyMMdd")
+                 udcheck.ButtonTidOK.PerformClick()
+                 Assert.Equal("28:00", udcheck.lbTid.Text)
              End Sub)
     End Sub
 

@@ -34,13 +34,15 @@ Public Class DataLayerTests
     Public Sub MoentOgKortSummeresPrAutomat()
         OpenKunde()
         Global_function.MasterType("PSAM")
-        Execute("INSERT INTO CoinEvents (Device_ID, ClientTime, Amount, gebyr100) VALUES (901, CONVERT(DATETIME, '02-01-2020 10:00:00', 105), 10, 0), (901, CONVERT(DATETIME, '02-01-2020 11:00:00', 105), 5, 0)")
+        Execute("INSERT INTO CoinEvents (Device_ID, ClientTime, Amount, gebyr100) VALUES (901, CONVERT(DATETIME, '02-01-2020 10:00:00', 105), 10, 0), (901, CONVERT(DATETIME, '02-01-2020 11:00:00', 105), 5, 0), " &
+                "(901, CONVERT(DATETIME, '02-01-2020 23:59:30', 105), 1, 0)")
         Execute("INSERT INTO TransActionTable (CardFirm, DeviceID, CardNbr, TransactionTimeStamp, TransactionTimeStampDT, Amount, Amount100, Gebyr100, ReturnCode) " &
                 "VALUES (N'VISA', 901, N'4571000000001234', N'02-01-2020 10:30:00', CONVERT(DATETIME, '02-01-2020 10:30:00', 105), N'12', 1250, 100, N'0')")
         Try
             Dim moent As SortedList(Of Long, DeviceIDAndAmount) = Sydalor.Util.DataLayer.CoinEvents.HentCoinStatusByDate(#1/2/2020#, #1/2/2020#)
-            Assert.Equal(1500, moent(901).Amount)
-            Assert.Equal(2, moent(901).Count)
+            ' The default end 23:59 takes in the whole last minute of the day.
+            Assert.Equal(1600, moent(901).Amount)
+            Assert.Equal(3, moent(901).Count)
 
             Dim kort As SortedList(Of Long, DeviceIDAndAmount) = Sydalor.Util.DataLayer.TransActionTable.HentTransActionStatusByDate(#1/2/2020#, #1/2/2020#)
             Assert.Equal(1250, kort(901).Amount)
