@@ -546,32 +546,32 @@ Public Class UserControlSoegIndCheck
         If Me.ListViewSoegIndchk.SelectedItems(0).SubItems(ix).Text.ToUpper <> "INDE" Then Exit Sub
 
         Dim aut As Int64
-        aut = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(0).Text.ToString, Int64)
-        Dim Nr As String = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(1).Text.ToString, String)
-        Dim kortNr As String = ""
+        aut = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(0).Text, Int64)
+        Dim Nr As String = ListViewSoegIndchk.SelectedItems.Item(0).SubItems(1).Text
+        Dim indTid As String = ""
         Dim regnr As String = ""
         Dim takst As String = ""
 
         If mainInt.RegNrWithInchk Then
             If mainInt.multiTakst Then
-                regnr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(2).Text.ToString, String)
-                takst = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(3).Text.ToString, String)
-                kortNr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(4).Text.ToString, String)
+                regnr = ListViewSoegIndchk.SelectedItems.Item(0).SubItems(2).Text
+                takst = ListViewSoegIndchk.SelectedItems.Item(0).SubItems(3).Text
+                indTid = ListViewSoegIndchk.SelectedItems.Item(0).SubItems(4).Text
             Else
-                regnr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(2).Text.ToString, String)
-                kortNr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(3).Text.ToString, String)
+                regnr = ListViewSoegIndchk.SelectedItems.Item(0).SubItems(2).Text
+                indTid = ListViewSoegIndchk.SelectedItems.Item(0).SubItems(3).Text
             End If
         Else
             If mainInt.multiTakst Then
-                takst = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(2).Text.ToString, String)
-                kortNr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(3).Text.ToString, String)
+                takst = ListViewSoegIndchk.SelectedItems.Item(0).SubItems(2).Text
+                indTid = ListViewSoegIndchk.SelectedItems.Item(0).SubItems(3).Text
             Else
-                kortNr = CType(ListViewSoegIndchk.SelectedItems.Item(0).SubItems(2).Text.ToString, String)
+                indTid = ListViewSoegIndchk.SelectedItems.Item(0).SubItems(2).Text
             End If
             regnr = ""
         End If
 
-        mainInt.ShowCheckOut(aut, Nr, regnr, takst, kortNr, Me)
+        mainInt.ShowCheckOut(aut, Nr, regnr, takst, indTid, Me)
 
         Exit Sub
     End Sub
