@@ -96,7 +96,7 @@ Public Class NiveauHolder
 
 #Region "Movement of mNiveauImage"
 
-    Private Sub DoubleClickedNiveauImage(ByVal sender As Object, ByVal e As EventArgs) Handles mNiveauImage.DoubleClickedNiveauImage
+    Private Sub DoubleClickedNiveauImage(ByVal sender As Object, ByVal e As EventArgs)
         Dim mSender As NiveauImage = CType(sender, NiveauImage)
         ' A double-click selects the image's node in the tree and cancels any pick-up in progress.
         mSender.TreeView.oTv.SelectedNode = mSender.TreeNode
@@ -120,10 +120,10 @@ Public Class NiveauHolder
                 x = CInt(sender.Top / 100) * 100
                 sender.TreeNode.ImageCordY = x
                 Dim CT As New CTreeView
-                ' A failed save is swallowed, and the image is released either way.
+                ' A failed save is shown, and the image is released either way.
                 CT.SaveNodeToDb(sender.TreeNode, 9999)
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical, g_myAppConsts.MsgCaption)
             End Try
             mMouseIsDown = False
             mSelectedNiveauImage = Nothing
