@@ -168,11 +168,20 @@ Public Class SwippPayment
         sSQL.Append("([paytime] BETWEEN  ")
         sSQL.Append("CONVERT(DATETIME, '" + pFromDate.ToString("dd-MM-yyyy") + " 00:00:00', 105) AND ")
         sSQL.Append("CONVERT(DATETIME, '" + pToDate.ToString("dd-MM-yyyy") + " 23:59:59', 105)) ")
+        Dim sqlParams As New ArrayList
+        If pALDeviceID.Count > 0 Then
+            sSQL.Append("AND device IN (")
+            For i As Integer = 0 To pALDeviceID.Count - 1
+                sSQL.Append(If(i > 0, ",", "") & "@Device" & i)
+                sqlParams.Add(New SqlParameter("@Device" & i, pALDeviceID(i)))
+            Next
+            sSQL.Append(") ")
+        End If
         sSQL.Append("GROUP BY [paytime]")
         Dim l As New List(Of VIEWAlleTransaktioner.TimeAmountCountTableName)
         Dim dr As SqlDataReader = Nothing
         Try
-            dr = SolBase.GetInstance.OpenDataReader(sSQL.ToString)
+            dr = SolBase.GetInstance.OpenDataReader(sSQL.ToString, sqlParams)
         Catch ex As Exception
             dr = Nothing
         End Try
