@@ -79,11 +79,11 @@ Public Class PrintKvittering
             Return valStr(_amount100)
         End Get
         Set(value As String)
-            ' Text after the comma is added as whole hundredths: "123,45" gives 12345, "12,5"
-            ' gives 1205. A value with a point instead of a comma makes Integer.Parse throw.
+            ' The first two digits after the comma are the øre: "123,45" gives 12345, "12,5"
+            ' gives 1250. A value with a point instead of a comma makes Integer.Parse throw.
             Dim v() As String = value.Split(","c)
             _amount100 = Integer.Parse(v(0)) * 100
-            If v.Length > 1 Then _amount100 += Integer.Parse(v(1))
+            If v.Length > 1 Then _amount100 += Integer.Parse(v(1).PadRight(2, "0"c).Substring(0, 2))
         End Set
     End Property
 
