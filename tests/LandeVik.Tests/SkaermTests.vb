@@ -18,6 +18,11 @@ Public Class SkaermTests
         pGrid.EndEdit()
     End Sub
 
+    ''' <summary>Clicks a list as the user does, whatever it has selected.</summary>
+    Private Shared Sub Klik(ByVal pListe As ListView)
+        GetType(ListView).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pListe, {EventArgs.Empty})
+    End Sub
+
     <Fact>
     Public Sub SkiltetsGemteTiderHentesOgEnIndtastetTidGemmes()
         OnUi(Sub()
@@ -89,6 +94,9 @@ Public Class SkaermTests
                          dialog.mtbDate.Text = dato
                          dialog.TextBoxFreeDay.Text = "Juleaften"
                          dialog.ButtonSave.PerformClick()
+                         ' A ctrl-click that clears the selection leaves the details as they are.
+                         dialog.ListViewFreedays.SelectedItems.Clear()
+                         Klik(dialog.ListViewFreedays)
                      End Sub)
 
                  Assert.Equal(1, Koer("SELECT COUNT(*) FROM FreeDays WHERE Group_ID = 1 AND Freeday = N'Juleaften' AND DateOfFreeDay = CONVERT(datetime, '" & dato & "', 105)"))
@@ -102,9 +110,14 @@ Public Class SkaermTests
                  IDialog(Of forms.FormFastAutoUdcheck)(Hovedvindue(), HeaderClass.HeaderMenu.Administration, "Fast automatisk udcheckning",
                      Sub(dialog)
                          dialog.ComboBoxGroup_ID.SelectedIndex = 0
+                         ' The empty list's "Ingen data" row, and a click that clears the selection, show no entry.
+                         dialog.ListViewFastAutoUdcheck.Items(0).Selected = True
+                         Klik(dialog.ListViewFastAutoUdcheck)
                          dialog.ComboBoxDayOfWeek.SelectedIndex = 0
                          dialog.TextBoxTid.Text = "04:30"
                          dialog.ButtonSave.PerformClick()
+                         dialog.ListViewFastAutoUdcheck.SelectedItems.Clear()
+                         Klik(dialog.ListViewFastAutoUdcheck)
                      End Sub)
 
                  Assert.Equal(1, Koer("SELECT COUNT(*) FROM FastAutoUdcheck WHERE Group_ID = 1 AND DayOfWeek = N'Monday' AND Tid = N'04:30'"))

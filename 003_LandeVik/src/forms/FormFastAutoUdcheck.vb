@@ -180,7 +180,11 @@ Public Class FormFastAutoUdcheck
 
     Private Sub ListViewFastAutoUdcheck_Click(sender As Object, e As EventArgs) Handles ListViewFastAutoUdcheck.Click
         ' The entry is fetched again by ID, so the details show the stored values rather than the
-        ' list text.
+        ' list text. A ctrl-click that clears the selection, or the "Ingen data" row of an empty
+        ' list, shows nothing new.
+        If ListViewFastAutoUdcheck.SelectedItems.Count = 0 OrElse Not IsNumeric(ListViewFastAutoUdcheck.SelectedItems(0).Text) Then
+            Exit Sub
+        End If
         Dim lID As Long = CLng(ListViewFastAutoUdcheck.SelectedItems(0).SubItems(0).Text)
         Dim lFastAutoUdcheck As FastAutoUdcheck
 
@@ -237,7 +241,7 @@ Public Class FormFastAutoUdcheck
     End Sub
 
     Private Sub ButtonDelete_Click(sender As Object, e As EventArgs) Handles ButtonDelete.Click
-        If ListViewFastAutoUdcheck.SelectedItems.Count = 0 Then
+        If ListViewFastAutoUdcheck.SelectedItems.Count = 0 OrElse Not IsNumeric(ListViewFastAutoUdcheck.SelectedItems(0).Text) Then
             Exit Sub
         End If
         Dim lID As Long = CLng(ListViewFastAutoUdcheck.SelectedItems(0).SubItems(0).Text)

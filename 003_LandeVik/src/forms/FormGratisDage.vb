@@ -173,6 +173,11 @@ Public Class FormGratisDage
         Dim nId As Long
         Dim myFreedays As FreeDays
 
+        ' A ctrl-click that clears the selection, or the "Ingen data" row of an empty list, shows
+        ' nothing new.
+        If ListViewFreedays.SelectedItems.Count = 0 OrElse Not IsNumeric(ListViewFreedays.SelectedItems(0).Text) Then
+            Exit Sub
+        End If
         ' The ID text is converted implicitly to Long.
         nId = ListViewFreedays.SelectedItems(0).SubItems(0).Text
         Call OpenDBCustomer()
@@ -262,7 +267,7 @@ Public Class FormGratisDage
         Dim myFreedays As FreeDays
 
         With ListViewFreedays
-            If .SelectedItems.Count = 0 Then
+            If .SelectedItems.Count = 0 OrElse Not IsNumeric(.SelectedItems(0).Text) Then
                 Exit Sub
             End If
             lstrID = .SelectedItems(0).SubItems(0).Text
