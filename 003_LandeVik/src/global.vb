@@ -69,10 +69,9 @@ Public Module [global]
         Dim ySectionKey As String = "PRINT_" & pUserControlName
         Dim yForefindTest As String = glbNewIniFile.GetValueBySectionAndKey(ySectionKey, "Header")
 
-        ' The header is appended to glbStdHeader itself, so every call for a configured control
-        ' adds it again after a "<br>".
+        ' The header follows glbStdHeader after a "<br>"; glbStdHeader itself is left as it is.
         If yForefindTest <> "" Then
-            glbStdHeader = glbStdHeader & "<br>" & glbNewIniFile.GetValueBySectionAndKey(ySectionKey, "Header")
+            Return glbStdHeader & "<br>" & glbNewIniFile.GetValueBySectionAndKey(ySectionKey, "Header")
         End If
         Return glbStdHeader
     End Function

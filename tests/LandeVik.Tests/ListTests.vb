@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports Xunit
 
-''' <summary>The rules the lists rest on: sorting by a clicked column, and card numbers shown by their prefix.</summary>
+''' <summary>The rules the lists rest on: sorting by a clicked column, card numbers shown by their prefix, and the print header.</summary>
 Public Class ListTests
 
     Private Shared Function Kolonne(ByVal lv As ListView, ByVal col As Integer) As String()
@@ -47,6 +47,13 @@ Public Class ListTests
         Assert.Equal(KortPrefix.KortType.VISA, GetCreditCardTypes("4000000000001234"))
         Assert.Equal("999xxxx999", CardNbrxxxx("9990000999"))
         Assert.Equal("KORTNR FEJL", CardNbrxxxx("123"))
+    End Sub
+
+    <Fact>
+    Public Sub EnListesUdskriftshovedKommerEnGangHverGang()
+        glbNewIniFile.AddKey("Header", "Kasse 1", "PRINT_UserControlKasse")
+        Assert.Equal("<br>Kasse 1", GetPrintHeaderToSave("UserControlKasse"))
+        Assert.Equal("<br>Kasse 1", GetPrintHeaderToSave("UserControlKasse"))
     End Sub
 
 End Class
